@@ -1,0 +1,6 @@
+''' <summary>
+''' Callers drive ProgressBar1 directly through its Friend field.
+''' </summary>
+Public Class frmProgress
+
+End Class

@@ -1,0 +1,3 @@
+Public NotInheritable Class AppLauncher
+
+End Class

@@ -1,0 +1,29 @@
+Imports SystemUtilities
+Imports DevExpress.XtraEditors
+
+Public Class frmMain
+
+#Region "Form Functions"
+    Private Sub btHideDisplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseDisplayButton.Click
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
+
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim rScreen As Rectangle = SystemInformation.WorkingArea
+        Dim loc_x As Integer = rScreen.Left + rScreen.Width - Me.Width
+        Dim loc_y As Integer = rScreen.Top + rScreen.Height - Me.Height
+        Me.Location = New Point(loc_x, loc_y)
+
+        Me.ReminderView.ShowView = True
+    End Sub
+
+    Private Sub UcReminderView1_DocID(ByVal DocID As Long) Handles ReminderView.DocID
+        Dim DocView As New frmView
+        DocView.DocID = DocID
+
+        DocView.StartPosition = FormStartPosition.CenterScreen
+        DocView.ShowDialog(Me)
+    End Sub
+#End Region
+
+End Class
