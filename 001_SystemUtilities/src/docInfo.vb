@@ -267,7 +267,7 @@ Public Class docInfo
             Dim qry As String = "UPDATE Document SET SFID = " + NewSubFolderID.ToString + " WHERE DocID= " + _DocId.ToString
             If DBTools.ExecNonQuery(qry) = True Then
                 ' The audit event is written before _sfid changes so it can report the old folder.
-                AuditEvent(AuditValues.Field_Updated, "Document Record: " + _DocId.ToString + " Changed From FolderID: " + _sfid.ToString + " To FolderID: " + NewSubFolderID.ToString + _
+                AuditEvent(AuditValues.Document_moved, "Document Record: " + _DocId.ToString + " Changed From FolderID: " + _sfid.ToString + " To FolderID: " + NewSubFolderID.ToString + _
                              String.Empty)
                 _sfid = NewSubFolderID
                 Return True

@@ -3,4 +3,7 @@
 ''' </summary>
 Public Class frmProgress
 
+    Public Function GetProgressBar() As ProgressBar
+        Return ProgressBar1
+    End Function
 End Class

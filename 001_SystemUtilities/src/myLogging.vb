@@ -37,9 +37,9 @@ Public Class myLogging
     ''' </summary>
     Public Shared Sub LogError(ByVal inboundEX As Exception, _
                                ByVal traceLevel As TraceEventType, _
-                               ByVal errorCaption As String, _
-                               ByVal errorType As System.Windows.Forms.MessageBoxIcon, _
-                               ByVal errorButtons As System.Windows.Forms.MessageBoxButtons, _
+                               Optional ByVal errorCaption As String = "", _
+                               Optional ByVal errorType As System.Windows.Forms.MessageBoxIcon = MessageBoxIcon.Error, _
+                               Optional ByVal errorButtons As System.Windows.Forms.MessageBoxButtons = MessageBoxButtons.OK, _
                                Optional ByVal ShowMessageBox As Boolean = True, _
                                Optional ByVal ShowDebugInfo As Boolean = False)
 

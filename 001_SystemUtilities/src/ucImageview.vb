@@ -135,6 +135,12 @@ Partial Public Class ucImageview
 #End Region
 #Region "Metodos Privados"
 
+    ''' <summary>
+    ''' Fills thumbView with one item per page of CurrentFile.
+    ''' </summary>
+    Private Sub LoadThumbnails()
+    End Sub
+
     Private Sub OpenImage(ByVal imageIndex As Int32)
         Try
             imageView.Open(CurrentFile, imageIndex)

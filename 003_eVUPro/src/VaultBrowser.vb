@@ -36,6 +36,8 @@ Partial Public NotInheritable Class VaultBrowser
     Public Delegate Sub IntHandler(ByVal LoadCompleteCount As Integer)
     Public Event DataModified As BoolHandler
     Public Event DataLoadComplete As IntHandler
+    Public Event SelectionChanged(ByVal hasDocument As Boolean)
+    Public Event ActionRequested(ByVal action As Integer)
 
 #End Region
 
@@ -48,6 +50,29 @@ Partial Public NotInheritable Class VaultBrowser
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+    End Sub
+
+    Public ReadOnly Property SelectedNode() As TreeNode
+        Get
+            Return vaultList.SelectedNode
+        End Get
+    End Property
+
+    Public Sub SetCabinet(ByVal cabinetId As Long)
+        longSelectedVaultID = cabinetId
+    End Sub
+
+    Public Sub Search(ByVal text As String)
+    End Sub
+
+    Public Sub AdvancedSearch(ByVal criteria As SystemUtilities.advSearch)
+    End Sub
+
+    Public Sub ClearResults()
+        vaultList.Nodes.Clear()
+    End Sub
+
+    Public Sub ShowDocument(ByVal docId As Long)
     End Sub
 
 End Class

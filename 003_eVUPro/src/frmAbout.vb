@@ -27,6 +27,12 @@ Public Class frmAbout
         End Set
     End Property
 
+    Public ReadOnly Property GetOkButton() As Button
+        Get
+            Return OKButton
+        End Get
+    End Property
+
     Private Sub AboutBox1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OKButton.Click
         Me.Close()
     End Sub

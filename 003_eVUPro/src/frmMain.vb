@@ -29,7 +29,7 @@ Public Class frmMain
 
         Me.Text = mySystem.SystemTitle
 
-        myLogging.AuditEvent(myLogging.AuditValues.ApplicationStart, String.Empty)
+        myLogging.AuditEvent(myLogging.AuditValues.Start_application, String.Empty)
 
         ' The splash thread is ended only after the cabinet list, the initial search and the
         ' start audit have finished.
@@ -95,24 +95,24 @@ Public Class frmMain
         ElseIf sender Is mnuAddDoc Then
             btAddDoc_Click()
         ElseIf sender Is ExitMenuItem Then
-            myLogging.AuditEvent(myLogging.AuditValues.ApplicationClose, String.Empty)
+            myLogging.AuditEvent(myLogging.AuditValues.Exit_application, String.Empty)
             DocumentDisplay.ClearDisplay()
             Me.CleanWorkFiles()
             Application.Exit()
         ElseIf sender Is UpdatesMenuItem Then
-            mySystem.TriggerTask(mySystem.TriggerType.CheckUpdate)
+            mySystem.TriggerTask(mySystem.TriggerType.CheckForUpdates)
         ElseIf sender Is WebSiteMenuItem Then
-            mySystem.TriggerTask(mySystem.TriggerType.NavWebSite)
+            mySystem.TriggerTask(mySystem.TriggerType.OpenWebSite)
         ElseIf sender Is mnuGoogleGroup Then
-            mySystem.TriggerTask(mySystem.TriggerType.NavGoogleGroup)
+            mySystem.TriggerTask(mySystem.TriggerType.GoogleGroup)
         ElseIf sender Is BlogMenuItem Then
-            mySystem.TriggerTask(mySystem.TriggerType.NavBlog)
+            mySystem.TriggerTask(mySystem.TriggerType.Blog)
         ElseIf sender Is OpenHelpMenuItem Then
-            mySystem.TriggerTask(mySystem.TriggerType.OpenHelp)
+            mySystem.TriggerTask(mySystem.TriggerType.helpFile)
         ElseIf sender Is OptionsMenuItem Then
             ShowAdmin()
         ElseIf sender Is SupportMenuItem Then
-            mySystem.TriggerTask(mySystem.TriggerType.NavSupport)
+            mySystem.TriggerTask(mySystem.TriggerType.EmailSupport)
         ElseIf sender Is ChangeServerMenuItem Then
             ChangeServer()
         End If

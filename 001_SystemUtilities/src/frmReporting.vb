@@ -1,0 +1,6 @@
+''' <summary>
+''' Shows the audit trail that myLogging.AuditEvent writes.
+''' </summary>
+Public Class frmReporting
+    Inherits Form
+End Class
