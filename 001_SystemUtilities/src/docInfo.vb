@@ -281,11 +281,11 @@ Public Class docInfo
         ' EscapeString backslash-escapes quote characters for use inside the quoted literal. A
         ' Nothing user becomes an empty string.
         Dim safeUserID As String = If(UserID Is Nothing, String.Empty, MySqlHelper.EscapeString(UserID))
-        Dim userLocked As Object = DBTools.ExecScalar("SELECT UserID FROM FileLock WHERE DocID= " + _DocId.ToString + " AND UserID ='" + safeUserID + String.Empty)
+        Dim userLocked As Object = DBTools.ExecScalar("SELECT UserID FROM FileLock WHERE DocID= " + _DocId.ToString + " AND UserID ='" + safeUserID + "'")
         ' Nothing, whether from no row or a logged query error, is treated as unlocked, and a lock
         ' row is inserted for this user.
         If userLocked Is Nothing Then
-            DBTools.ExecNonQuery("INSERT INTO Filelock (UserID,DocID) VALUES('" + safeUserID + "', " + _DocId.ToString + String.Empty)
+            DBTools.ExecNonQuery("INSERT INTO Filelock (UserID,DocID) VALUES('" + safeUserID + "', " + _DocId.ToString + ")")
             Return True
         Else
             ' The holder is compared to UserID without regard to case.

@@ -161,7 +161,7 @@ Public Class ucRepositoryManager
                 mnuAddNode.Visible = False
                 mnuEditNode.Visible = True
                 mnuDeleteNode.Visible = True
-                mnuConfigSec.Visible = CBool(IIf(DBTools.ExecScalar("SELECT status FROM security_u WHERE nodeID=") = 0, False, True))
+                mnuConfigSec.Visible = CBool(IIf(DBTools.ExecScalar("SELECT status FROM security_u WHERE nodeID=" & CType(repositoryView.SelectedNode.Tag, SubfolderInfo).ID) = 0, False, True))
                 mnuSep1.Visible = False
                 mnuSep2.Visible = True
 

@@ -124,13 +124,13 @@ Public Class frmMain
     Private Sub LoadCabinetList()
         Dim allCabinets As cabInfo
         Dim ds As DataSet
-        Dim sql As String = ""
+        Dim sql As String = "Select count(*) from tblcabinet"
         ' With a count of zero, search stays disabled and the combo is left as it was.
         If CLng(DBTools.ExecScalar(sql)) = 0 Then
             EnableSearch(False)
             Exit Sub
         End If
-        sql = ""
+        sql = "Select * from tblcabinet "
         EnableSearch(True)
         CabinetCombo.Items.Clear()
         ' Index 0 is always this "all cabinets" entry with ID -1. DoSimpleSearch turns -1 into
@@ -140,7 +140,7 @@ Public Class frmMain
         ds = DBTools.ExecQuery(sql)
         If ds.Tables(0).Rows.Count <> 0 Then
             For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
-                Dim cab As New cabInfo(CLng(ds.Tables(0).Rows(i)("")), CStr(ds.Tables(0).Rows(i)("")))
+                Dim cab As New cabInfo(CLng(ds.Tables(0).Rows(i)("autoid")), CStr(ds.Tables(0).Rows(i)("name")))
                 CabinetCombo.Items.Add(cab)
             Next
         End If
