@@ -152,7 +152,7 @@ Public Class frmMain
         ' still tried. The outer Try covers a failure to list the directory.
         Dim workDir As New DirectoryInfo(mySystem.ApplicationWorkingDir)
         Try
-            For Each workFile As FileInfo In workDir.GetFiles("")
+            For Each workFile As FileInfo In workDir.GetFiles("*")
                 Try
                     workFile.Delete()
                 Catch ex As Exception
@@ -172,19 +172,19 @@ Public Class frmMain
             ' The default port leaves the server name alone. Any other port, such as 3307, is
             ' appended as text.
             If frmServer.ServerPort <> 3306 Then
-                server = server & "" & CStr(frmServer.ServerPort)
+                server = server & ":" & CStr(frmServer.ServerPort)
             End If
             frmServer.Dispose()
             Dim serverSection As Section
             Dim ini As New INIFile
-            serverSection = New Section("")
+            serverSection = New Section("db")
             Dim serverKey As New Key
-            serverKey.Name = ""
+            serverKey.Name = "db"
             serverKey.Value = server
             serverSection.Keys.Add(serverKey)
             ' The INI object holds only this one section.
             ini.Sections.Add(serverSection)
-            ini.SaveFile(Path.Combine(mySystem.ApplicationDBPath, ""))
+            ini.SaveFile(Path.Combine(mySystem.ApplicationDBPath, "system.ini"))
             ' The new server is used at once for queries and is also saved to the file for
             ' later runs.
             DBTools.ServerString = server

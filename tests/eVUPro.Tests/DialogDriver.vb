@@ -1,0 +1,40 @@
+''' <summary>
+''' Works the modal dialogs a test reaches: a WinForms timer ticks inside their modal loop, closes
+''' message boxes (keeping their captions and texts) and hands every other dialog to the test.
+''' </summary>
+Public NotInheritable Class DialogDriver
+    Implements IDisposable
+
+    Private WithEvents _timer As New Timer With {.Interval = 300}
+    Private ReadOnly _handler As Action(Of Form)
+    Public ReadOnly Captions As New List(Of String)
+    Public ReadOnly Texts As New List(Of String)
+
+    Public Sub New(Optional ByVal handler As Action(Of Form) = Nothing)
+        _handler = handler
+        _timer.Start()
+    End Sub
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+        Dim forms As New List(Of Form)
+        For Each f As Form In Application.OpenForms
+            forms.Add(f)
+        Next
+        For Each f As Form In forms
+            If Not f.Modal Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                Captions.Add(f.Text)
+                For Each c As Control In f.Controls
+                    Texts.Add(c.Text)
+                Next
+                f.Close()
+            ElseIf _handler IsNot Nothing Then
+                _handler(f)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Dispose()
+    End Sub
+End Class

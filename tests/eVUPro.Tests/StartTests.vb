@@ -1,0 +1,83 @@
+Imports System.Reflection
+Imports SystemUtilities
+
+''' <summary>
+''' Both programs start through mySystem.InitDesktop and the licence check, which refuses here.
+''' </summary>
+Public Class StartTests
+    Implements IClassFixture(Of DatabaseFixture)
+
+    Private Shared ReadOnly IniPath As String = Path.Combine(mySystem.ApplicationDBPath, "system.ini")
+
+    ''' <summary>Fills the server dialog with 127.0.0.1 and the port, and connects.</summary>
+    Private Shared Function ConnectTo127(ByVal port As Integer) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim dlg = TryCast(f, frmServerSelect)
+                   If dlg Is Nothing Then Return
+                   dlg.ServerTextBox.Text = "127.0.0.1"
+                   dlg.CustomPortRadio.Checked = port <> 3306
+                   dlg.PortUpDown.Value = port
+                   dlg.OkButton.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>The start's outcome is shared state; later tests start from a full system again.</summary>
+    Private Shared Sub ResetStart()
+        GetType(mySystem).GetField("noStartup", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, False)
+        GetType(mySystem).GetField("_boolSystemFull", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, True)
+        DBTools.ServerString = "localhost"
+    End Sub
+
+    <Fact>
+    Public Sub FirstStartAsksForTheServerThenEndsAtTheLicenceRefusal()
+        Dim saved As String = If(File.Exists(IniPath), File.ReadAllText(IniPath), Nothing)
+        If Directory.Exists(mySystem.ApplicationDBPath) Then Directory.Delete(mySystem.ApplicationDBPath, True)
+        Try
+            Dim app As New eVU_Pro.My.MyApplication
+            Dim args As New ApplicationServices.StartupEventArgs(New System.Collections.ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
+            Dim goOn As Boolean
+            Using driver As New DialogDriver(ConnectTo127(port:=3306))
+                goOn = CBool(GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnStartup", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(app, {args}))
+                Assert.Equal({"Fatal Error"}, driver.Captions)
+            End Using
+            Assert.False(goOn)
+            Assert.True(mySystem.StartUpError)
+            Assert.False(mySystem.SystemFull)
+            Assert.Equal("127.0.0.1", INIFile.GetValue("db", "db", IniPath))
+            Assert.Contains("server=127.0.0.1;", DBTools.connectionstring)
+        Finally
+            ResetStart()
+            If saved IsNot Nothing Then File.WriteAllText(IniPath, saved)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChangeServerWritesTheIniThatTheStartReads()
+        Dim saved As String = If(File.Exists(IniPath), File.ReadAllText(IniPath), Nothing)
+        Try
+            Using main As New eVU_Pro.frmMain, driver As New DialogDriver(ConnectTo127(port:=3307))
+                main.ChangeServerMenuItem.PerformClick()
+            End Using
+            Assert.Contains("server=127.0.0.1:3307;", DBTools.connectionstring)
+            Dim read As MethodInfo = GetType(mySystem).GetMethod("GetServerString", BindingFlags.NonPublic Or BindingFlags.Static)
+            Assert.Equal("127.0.0.1:3307", read.Invoke(Nothing, Nothing))
+        Finally
+            ResetStart()
+            If saved IsNot Nothing Then File.WriteAllText(IniPath, saved)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MainWindowSearchesOnlyWithACabinetAndShowsTheTitle()
+        Using empty As New eVU_Pro.frmMain
+            Assert.False(empty.SearchButton.Enabled)
+        End Using
+        Dim cab As New cabInfo("Only", Now.ToString("yyyy-MM-dd hh:mm:ss"), "alice")
+        Using main As New eVU_Pro.frmMain
+            Assert.True(main.SearchButton.Enabled)
+            Assert.Equal(2, main.CabinetCombo.Items.Count)
+            Assert.Equal(mySystem.SystemTitle, main.Text)
+        End Using
+        cab.Delete()
+    End Sub
+End Class
