@@ -74,14 +74,14 @@ Public Class advSearch
             If TDate <> Nothing Then
                 strTerm = "(docdate BETWEEN '" & FDate.ToString("yyyy-MM-dd") & "' AND '" & TDate.ToString("yyyy-MM-dd") & "')"
             Else
-                If DtParam = "equal" Then
+                If DtParam = "On" Then
                     strTerm = "(docdate='" & FDate.ToString("yyyy-MM-dd") & "')"
                 Else
-                    strTerm = "doc.docdate" & IIf(DtParam = "before", "<", ">") & "date('" & FDate.ToString("yyyy-MM-dd") & "')"
+                    strTerm = "doc.docdate" & IIf(DtParam = "On or Before", "<=", ">=") & "date('" & FDate.ToString("yyyy-MM-dd") & "')"
                 End If
 
             End If
-            strTerm += " OR "
+            strTerm += " AND "
         End If
 
         strTerm += "((select count(did) from Document_Text where (keywords like '%" & safeSearch & "%' or ocrtext like '%" & safeSearch & "%') and did= id)>0)"

@@ -253,6 +253,8 @@ Partial Class frmMain
         '
         Me.SearchTextBox.Name = "txtSearch"
         Me.SearchTextBox.Size = New System.Drawing.Size(160, 31)
+        ' Mono lays a hosted text box out at its preferred width, which is 0 while it is empty.
+        Me.SearchTextBox.TextBox.MinimumSize = New System.Drawing.Size(160, 0)
         Me.SearchTextBox.ToolTipText = "Enter search criteria here"
         '
         'CabinetLabel

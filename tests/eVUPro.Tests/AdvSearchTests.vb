@@ -8,11 +8,11 @@ Public Class AdvSearchTests
     <Fact>
     Public Sub EachDateOperatorBuildsItsCondition()
         Dim d1 As New Date(2024, 3, 5), d2 As New Date(2024, 4, 1)
-        Assert.StartsWith("(docdate BETWEEN '2024-03-05' AND '2024-04-01') OR ", Term("x", d1, "between", d2))
-        Assert.StartsWith("(docdate='2024-03-05') OR ", Term("x", d1, "equal", Nothing))
-        Assert.StartsWith("doc.docdate<date('2024-03-05') OR ", Term("x", d1, "before", Nothing))
-        Assert.StartsWith("doc.docdate>date('2024-03-05') OR ", Term("x", d1, "after", Nothing))
-        Assert.StartsWith("((select count(did) from Document_Text", Term("x", Nothing, "equal", Nothing))
+        Assert.StartsWith("(docdate BETWEEN '2024-03-05' AND '2024-04-01') AND ", Term("x", d1, "Between", d2))
+        Assert.StartsWith("(docdate='2024-03-05') AND ", Term("x", d1, "On", Nothing))
+        Assert.StartsWith("doc.docdate<=date('2024-03-05') AND ", Term("x", d1, "On or Before", Nothing))
+        Assert.StartsWith("doc.docdate>=date('2024-03-05') AND ", Term("x", d1, "On or After", Nothing))
+        Assert.StartsWith("((select count(did) from Document_Text", Term("x", Nothing, "On", Nothing))
     End Sub
 
     <Fact>
