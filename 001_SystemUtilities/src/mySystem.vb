@@ -273,16 +273,16 @@ Public Class mySystem
     End Function
 
     Public Shared Function GetIconIndexValue(ByVal FileExtension As String) As Integer
-        Select Case FileExtension.ToLower
+        Select Case FileExtension.ToLower.TrimStart("."c)
             Case "doc", "docx", "dot", "dotx"
                 Return 3
             Case "xls", "xlsx", "xlt", "xlam", "xlsb", "xlsm", "xltm", "xlw"
                 Return 4
             Case "ppt", "pptx", "pps", "ppsx", "pptm", "potx", "pot"
                 Return 5
-            Case "pdf"
+            Case "pdf", "jpg", "png", "tif", "tiff", "bmp", "jpeg", "gif"
                 Return 6
-            Case "jpg", "png", "tiff", "bmp", "jpeg", "gif"
+            Case "txt", "rtf", "xml"
                 Return 7
             Case "zip", "rar"
                 Return 8

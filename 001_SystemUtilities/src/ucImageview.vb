@@ -139,6 +139,15 @@ Partial Public Class ucImageview
     ''' Fills thumbView with one item per page of CurrentFile.
     ''' </summary>
     Private Sub LoadThumbnails()
+        ThumbLoader = New LoadTIFFImages
+        ThumbLoader.FileName = CurrentFile
+        ThumbLoader.PageCount = PageCount
+        ThumbLoader.LoadFile()
+        thumbView.Clear()
+        For i As Integer = 1 To ThumbLoader.FileList.Count
+            thumbView.Add(CType(ThumbLoader.FileList(i), Atalasoft.Imaging.AtalaImage), "Pág " & i)
+        Next
+        SplitContainer1.Panel2Collapsed = False
     End Sub
 
     Private Sub OpenImage(ByVal imageIndex As Int32)

@@ -2,6 +2,8 @@
 ' Decoding goes through System.Drawing; a format it cannot read fails as the codec would.
 Imports System.IO
 Imports System.Drawing.Imaging
+Imports BitMiracle.LibTiff
+Imports BitMiracle.LibTiff.Classic
 
 Namespace Atalasoft.Imaging.Codec
     Public Enum TiffCompression
@@ -101,17 +103,64 @@ Namespace Atalasoft.Imaging.Codec
         End Property
     End Class
 
+    ''' <summary>Writes TIFF files of one or more pages through LibTiff.NET.</summary>
     Public Class TiffEncoder
         Inherits ImageEncoder
 
         Public Property Compression As TiffCompression
+        ''' <summary>Adds the image as a further page of the TIFF already in the stream.</summary>
         Public Property Append As Boolean
 
-        Protected Overrides ReadOnly Property Format As ImageFormat
-            Get
-                Return ImageFormat.Tiff
-            End Get
-        End Property
+        Public Overrides Sub Save(ByVal stream As Stream, ByVal image As AtalaImage, ByVal progress As Object)
+            Dim pages As New List(Of AtalaImage)
+            If Append AndAlso stream.Length > 0 Then
+                For i As Integer = 0 To AtalaImage.FrameCount(stream) - 1
+                    pages.Add(New AtalaImage(stream, i, Nothing))
+                Next
+            End If
+            pages.Add(image)
+            SaveAll(stream, pages)
+        End Sub
+
+        Friend Overrides Sub SaveAll(ByVal stream As Stream, ByVal images As IList(Of AtalaImage))
+            stream.SetLength(0)
+            Using tif As Classic.Tiff = Classic.Tiff.ClientOpen("tiff", "w", stream, New OpenStream)
+                For page As Integer = 0 To images.Count - 1
+                    Dim bmp As New Bitmap(images(page).Bitmap)
+                    tif.SetField(TiffTag.IMAGEWIDTH, bmp.Width)
+                    tif.SetField(TiffTag.IMAGELENGTH, bmp.Height)
+                    tif.SetField(TiffTag.SAMPLESPERPIXEL, 3)
+                    tif.SetField(TiffTag.BITSPERSAMPLE, 8)
+                    tif.SetField(TiffTag.PHOTOMETRIC, Photometric.RGB)
+                    tif.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG)
+                    tif.SetField(TiffTag.COMPRESSION, If(Compression = TiffCompression.NoCompression, Classic.Compression.NONE, Classic.Compression.LZW))
+                    tif.SetField(TiffTag.ROWSPERSTRIP, bmp.Height)
+                    tif.SetField(TiffTag.SUBFILETYPE, FileType.PAGE)
+                    tif.SetField(TiffTag.PAGENUMBER, page, images.Count)
+                    Dim data As BitmapData = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), ImageLockMode.ReadOnly, Drawing.Imaging.PixelFormat.Format24bppRgb)
+                    Dim row(bmp.Width * 3 - 1) As Byte
+                    For y As Integer = 0 To bmp.Height - 1
+                        Runtime.InteropServices.Marshal.Copy(data.Scan0 + y * data.Stride, row, 0, row.Length)
+                        For x As Integer = 0 To row.Length - 3 Step 3
+                            Dim blue As Byte = row(x)
+                            row(x) = row(x + 2)
+                            row(x + 2) = blue
+                        Next
+                        tif.WriteScanline(row, y)
+                    Next
+                    bmp.UnlockBits(data)
+                    bmp.Dispose()
+                    tif.WriteDirectory()
+                Next
+            End Using
+        End Sub
+
+        ''' <summary>LibTiff's stream access that leaves the caller's stream open.</summary>
+        Private Class OpenStream
+            Inherits TiffStream
+            Public Overrides Sub Close(ByVal clientData As Object)
+            End Sub
+        End Class
     End Class
 End Namespace
 

@@ -113,6 +113,22 @@ Namespace Atalasoft.Imaging.WinControls
         Public Property LoadErrorMessage As String
         Public Property LoadMethod As ThumbLoadMethod
         Public Property ThumbnailSize As Size
+
+        ''' <summary>Adds a page's thumbnail with its caption.</summary>
+        Public Sub Add(ByVal image As AtalaImage, ByVal caption As String)
+            If LargeImageList Is Nothing Then
+                LargeImageList = New ImageList With {.ColorDepth = ColorDepth.Depth24Bit,
+                    .ImageSize = New Size(Math.Min(ThumbnailSize.Width, 256), Math.Min(ThumbnailSize.Height, 256))}
+            End If
+            LargeImageList.Images.Add(image.Bitmap)
+            Items.Add(caption, LargeImageList.Images.Count - 1)
+        End Sub
+
+        ''' <summary>Removes every thumbnail.</summary>
+        Public Shadows Sub Clear()
+            MyBase.Clear()
+            If LargeImageList IsNot Nothing Then LargeImageList.Images.Clear()
+        End Sub
     End Class
 
     ''' <summary>Prints each image of a collection on its own page.</summary>
