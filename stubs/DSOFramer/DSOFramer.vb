@@ -120,7 +120,20 @@ Namespace AxDSOFramer
             Return String.Join(Environment.NewLine, lines)
         End Function
 
+        ''' <summary>Prints the shown text through a print dialog.</summary>
         Public Sub ShowDialog(ByVal dialog As DSOFramer.dsoShowDialogType)
+            If dialog <> DSOFramer.dsoShowDialogType.dsoDialogPrint OrElse _fileName Is Nothing Then Return
+            Using job As New Printing.PrintDocument, dlg As New PrintDialog With {.Document = job}
+                Dim rest As String = DocumentText.Text
+                AddHandler job.PrintPage, Sub(sender As Object, e As Printing.PrintPageEventArgs)
+                                              Dim fitted, lines As Integer
+                                              e.Graphics.MeasureString(rest, Font, e.MarginBounds.Size, StringFormat.GenericDefault, fitted, lines)
+                                              e.Graphics.DrawString(rest.Substring(0, fitted), Font, Brushes.Black, e.MarginBounds)
+                                              rest = rest.Substring(fitted)
+                                              e.HasMorePages = fitted > 0 AndAlso rest.Length > 0
+                                          End Sub
+                If dlg.ShowDialog() = DialogResult.OK Then job.Print()
+            End Using
         End Sub
 
         Public Sub set_EnableFileCommand(ByVal item As DSOFramer.dsoFileCommandType, ByVal value As Boolean)

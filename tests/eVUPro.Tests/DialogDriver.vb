@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Works the modal dialogs a test reaches: a WinForms timer ticks inside their modal loop, closes
-''' message boxes (keeping their captions and texts) and hands every other dialog to the test.
+''' message boxes (keeping their captions) and hands every other dialog to the test.
 ''' </summary>
 Public NotInheritable Class DialogDriver
     Implements IDisposable
@@ -8,7 +8,6 @@ Public NotInheritable Class DialogDriver
     Private WithEvents _timer As New Timer With {.Interval = 300}
     Private ReadOnly _handler As Action(Of Form)
     Public ReadOnly Captions As New List(Of String)
-    Public ReadOnly Texts As New List(Of String)
 
     Public Sub New(Optional ByVal handler As Action(Of Form) = Nothing)
         _handler = handler
@@ -24,13 +23,22 @@ Public NotInheritable Class DialogDriver
             If Not f.Modal Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
                 Captions.Add(f.Text)
-                For Each c As Control In f.Controls
-                    Texts.Add(c.Text)
-                Next
                 f.Close()
             ElseIf _handler IsNot Nothing Then
                 _handler(f)
             End If
+        Next
+    End Sub
+
+    '''<summary>Accepts a dialog through its OK button.</summary>
+    Public Shared Sub Accept(ByVal dialog As Control)
+        For Each c As Control In dialog.Controls
+            Dim b = TryCast(c, Button)
+            If b IsNot Nothing AndAlso (b.DialogResult = DialogResult.OK OrElse b.Text.Replace("&", "") = "OK") Then
+                b.PerformClick()
+                Return
+            End If
+            Accept(c)
         Next
     End Sub
 

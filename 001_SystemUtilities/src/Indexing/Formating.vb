@@ -51,7 +51,7 @@ Public Class Formating
     End Function
     Private Shared Function replaceString(ByVal replc As String, ByVal wth As String, ByVal txt As String) As String
         Try
-            Return Regex.Replace(txt, replc, wth)
+            Return txt.Replace(replc, wth)
         Catch ex As Exception
             Return txt
         End Try

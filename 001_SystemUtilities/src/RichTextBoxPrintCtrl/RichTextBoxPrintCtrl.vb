@@ -22,6 +22,8 @@ Public Class RichTextBoxPrintCtrl
     ''' <returns>1 based index of the last printed character</returns>
     Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, _
                                 ByVal e As PrintPageEventArgs) As Integer
+        ' Mono has no USER32 to lay the rich text out on the printer, so the plain text is drawn.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Return PrintPlainText(charFrom, charTo, e)
         ' Indicate character from to character to
         Dim cRange As CharRange
         cRange.StartPos = charFrom
@@ -65,6 +67,20 @@ Public Class RichTextBoxPrintCtrl
         e.Graphics.ReleaseHdc(hdc)
 
         Return res.ToInt32()
+    End Function
+
+    ''' <summary>
+    ''' Draws as much of the plain text from charFrom as fits the page margins and returns the index
+    ''' of the first character left over; used where EM_FORMATRANGE cannot be sent (Mono).
+    ''' </summary>
+    Private Function PrintPlainText(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
+        Dim fmt As New StringFormat(StringFormatFlags.LineLimit)
+        Dim rest As String = Text.Substring(charFrom, charTo - charFrom)
+        Dim fitted, lines As Integer
+        e.Graphics.MeasureString(rest, Font, e.MarginBounds.Size, fmt, fitted, lines)
+        fitted = Math.Max(fitted, 1)
+        e.Graphics.DrawString(rest.Substring(0, fitted), Font, Brushes.Black, e.MarginBounds, fmt)
+        Return charFrom + fitted
     End Function
 
     Private Const WM_USER As Integer = &H400

@@ -447,7 +447,7 @@ Namespace My.Resources
             End Get
         End Property
 
-        '''<summary>Looks up a localized string similar to ([^\w\s])\1{2,}.</summary>
+        '''<summary>Looks up a localized string similar to ~~~~~.</summary>
         Friend ReadOnly Property Str103() As String
             Get
                 Return ResourceManager.GetString("Str103", resourceCulture)
