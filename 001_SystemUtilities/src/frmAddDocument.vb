@@ -81,7 +81,7 @@ Public Class frmAddDocument
         End If
         ' This is a case-insensitive substring test against the whole supported-extension string,
         ' not a match on whole entries.
-        If Not mySystem.SupportedFileExtensions().ToLower.Contains(extension.ToLower) Then
+        If Not mySystem.SupportedFileExtensions().ToLower.Contains(extension.ToLower.TrimStart("."c)) Then
             Return False
         End If
         Return True
@@ -463,7 +463,7 @@ Public Class frmAddDocument
         End If
 
         With oFD
-            .Filter = mySystem.SupportedFileExtensions()
+            .Filter = "Images|*.tif;*.tiff;*.jpg;*.jpeg;*.png;*.bmp;*.gif|Documents|" & mySystem.SupportedFileExtensions().Replace("<", "*.").Replace(">", "").Replace(",", ";")
             .FilterIndex = 1
             .Title = "Index scanned document from file"
             .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)

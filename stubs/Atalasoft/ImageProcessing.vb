@@ -36,12 +36,20 @@ Namespace Atalasoft.Imaging.ImageProcessing
         Public ReadOnly Property GetDocumentHistogram As Integer()
             Get
                 Dim counts(1) As Integer
-                Dim bmp As Bitmap = _image.Bitmap
-                For y As Integer = 0 To bmp.Height - 1
-                    For x As Integer = 0 To bmp.Width - 1
-                        counts(If(bmp.GetPixel(x, y).GetBrightness() < 0.5F, 0, 1)) += 1
+                Using bmp As New Bitmap(_image.Bitmap.Width, _image.Bitmap.Height, Drawing.Imaging.PixelFormat.Format24bppRgb)
+                    Using g As Graphics = Graphics.FromImage(bmp)
+                        g.DrawImage(_image.Bitmap, 0, 0, bmp.Width, bmp.Height)
+                    End Using
+                    Dim data As Drawing.Imaging.BitmapData = bmp.LockBits(New Rectangle(Point.Empty, bmp.Size), Drawing.Imaging.ImageLockMode.ReadOnly, bmp.PixelFormat)
+                    Dim row(bmp.Width * 3 - 1) As Byte
+                    For y As Integer = 0 To bmp.Height - 1
+                        Runtime.InteropServices.Marshal.Copy(data.Scan0 + y * data.Stride, row, 0, row.Length)
+                        For x As Integer = 0 To row.Length - 3 Step 3
+                            counts(If(CInt(row(x)) + row(x + 1) + row(x + 2) < 384, 0, 1)) += 1
+                        Next
                     Next
-                Next
+                    bmp.UnlockBits(data)
+                End Using
                 Return counts
             End Get
         End Property

@@ -1,6 +1,10 @@
-' Stand-in for Atalasoft.Twain, the TWAIN scanner interface, which no registry serves. A scanner
-' is a device that is not here: this offers one stand-in device.
+' Stand-in for Atalasoft.Twain, the TWAIN scanner interface, which no registry serves. A scanner is a
+' device that is not here: this offers one stand-in device whose acquisition yields, as scanned
+' pages, the image files (every frame of each) of the folder that the environment variable
+' TWAIN_SCAN_FOLDER names, in file-name order; none when it is unset.
 Imports System.ComponentModel
+Imports System.IO
+Imports Atalasoft.Imaging
 
 Namespace Atalasoft.Twain
     Public Enum CountryCode As Short
@@ -34,6 +38,23 @@ Namespace Atalasoft.Twain
 
     Public Class Device
         Public ReadOnly Property Identity As New Identity With {.ProductName = "Stand-in scanner"}
+
+        ''' <summary>Scans the pages waiting in the scan folder.</summary>
+        Public Function Acquire() As List(Of AtalaImage)
+            Dim pages As New List(Of AtalaImage)
+            Dim folder As String = Environment.GetEnvironmentVariable("TWAIN_SCAN_FOLDER")
+            If String.IsNullOrEmpty(folder) OrElse Not Directory.Exists(folder) Then Return pages
+            Dim files As String() = Directory.GetFiles(folder)
+            Array.Sort(files, StringComparer.Ordinal)
+            For Each f As String In files
+                Using s As New FileStream(f, FileMode.Open, FileAccess.Read)
+                    For frame As Integer = 0 To AtalaImage.FrameCount(s) - 1
+                        pages.Add(New AtalaImage(s, frame, Nothing))
+                    Next
+                End Using
+            Next
+            Return pages
+        End Function
     End Class
 
     Public Class Acquisition
