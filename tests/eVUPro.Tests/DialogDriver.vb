@@ -8,6 +8,8 @@ Public NotInheritable Class DialogDriver
     Private WithEvents _timer As New Timer With {.Interval = 300}
     Private ReadOnly _handler As Action(Of Form)
     Public ReadOnly Captions As New List(Of String)
+    '''<summary>The button a message box is answered with (for example "Yes"); closed when Nothing.</summary>
+    Public Property Reply As String
 
     Public Sub New(Optional ByVal handler As Action(Of Form) = Nothing)
         _handler = handler
@@ -23,7 +25,11 @@ Public NotInheritable Class DialogDriver
             If Not f.Modal Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
                 Captions.Add(f.Text)
-                f.Close()
+                Dim answer As Button = Nothing
+                For Each c As Control In f.Controls
+                    If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = Reply Then answer = CType(c, Button)
+                Next
+                If answer IsNot Nothing Then answer.PerformClick() Else f.Close()
             ElseIf _handler IsNot Nothing Then
                 _handler(f)
             End If

@@ -4,7 +4,7 @@
 Public Class FormsTests
     ''' <summary>These read the database in their constructors; the database tests build them.</summary>
     Private Shared ReadOnly ReadsDatabase As String() = {"frmAddDocument", "frmSysAdmin", "ucAuditManager",
-        "ucLicenseManager", "ucPermissionManager", "ucRepositoryManager", "eVU_Pro.frmMain"}
+        "ucLicenseManager", "ucPermissionManager", "ucRepositoryManager", "frmReporting", "eVU_Pro.frmMain"}
 
     <Fact>
     Public Sub EveryFormAndControlConstructs()
