@@ -46,6 +46,8 @@ Public Class ImportBackup
                     String.Format(My.Resources.Str33, DB_Name, m_PW, DQ & m_BackupFile & DQ))
             End Using
             proc.StartInfo.FileName = strFile
+            ' Mono cannot run a batch file; sh runs the same command line.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then proc.StartInfo.FileName = "sh" : proc.StartInfo.Arguments = DQ & strFile & DQ : proc.StartInfo.UseShellExecute = False
             proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             proc.Start()
             proc.WaitForExit()

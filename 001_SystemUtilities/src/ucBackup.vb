@@ -96,7 +96,8 @@ Public Class ucBackup
             If (Not objDiscMaster Is Nothing) Then
                 ' Only the disc master is released here. The recorder objects stay in the combo
                 ' until ReleaseDevices is called.
-                Marshal.ReleaseComObject(objDiscMaster)
+                ' Here and below only COM objects are released; a recorder stand-in is none.
+                If Marshal.IsComObject(objDiscMaster) Then Marshal.ReleaseComObject(objDiscMaster)
             End If
         End Try
     End Sub
@@ -113,7 +114,7 @@ Public Class ucBackup
                 If (currentRecorder IsNot Nothing) Then
                     ' Each recorder is released once. The items remain in the combo afterwards, so
                     ' they must not be used after this call.
-                    Marshal.ReleaseComObject(currentRecorder)
+                    If Marshal.IsComObject(currentRecorder) Then Marshal.ReleaseComObject(currentRecorder)
                 End If
             Next
         Catch ex As Exception
@@ -239,7 +240,7 @@ Public Class ucBackup
             SupportedMediaLabel.Text = My.Resources.SupportedMediaError
         Finally
             If (Not discFormatData Is Nothing) Then
-                Marshal.ReleaseComObject(discFormatData)
+                If Marshal.IsComObject(discFormatData) Then Marshal.ReleaseComObject(discFormatData)
             End If
         End Try
     End Sub
@@ -505,7 +506,12 @@ Public Class ucBackup
             Dim lpTotalNumberOfFreeBytes As Long
 
             ' Get the disk freespace information
-            GetDiskFreeSpaceEx(DestinationTextBox.Text, lpFreeBytesAvailable, lpTotalNumberOfBytes, lpTotalNumberOfFreeBytes)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                ' Mono has no kernel32; the drive that holds the folder tells its free space.
+                lpFreeBytesAvailable = New DriveInfo(DestinationTextBox.Text).AvailableFreeSpace
+            Else
+                GetDiskFreeSpaceEx(DestinationTextBox.Text, lpFreeBytesAvailable, lpTotalNumberOfBytes, lpTotalNumberOfFreeBytes)
+            End If
 
             ' Check if the requested target hard disk has enough free space
             Dim fi As New FileInfo(Path.Combine(mySystem.ApplicationWorkingDir, mstrZipFile))
@@ -639,7 +645,7 @@ Public Class ucBackup
                 myLogging.LogError(writeEx, TraceEventType.Error, My.Resources.UnspecifiedWriteError, MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
             Finally
                 If (Not fileSystemImage Is Nothing) Then
-                    System.Runtime.InteropServices.Marshal.FinalReleaseComObject(fileSystemImage)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(fileSystemImage) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(fileSystemImage)
                 End If
             End Try
 
@@ -656,11 +662,11 @@ Public Class ucBackup
             myLogging.LogError(ex, TraceEventType.Error, My.Resources.UnspecifiedBurnError, MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
         Finally
             If (Not burner Is Nothing) Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(burner)
+                If System.Runtime.InteropServices.Marshal.IsComObject(burner) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(burner)
             End If
 
             If (Not discFormatData Is Nothing) Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(discFormatData)
+                If System.Runtime.InteropServices.Marshal.IsComObject(discFormatData) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(discFormatData)
             End If
         End Try
     End Sub
@@ -766,7 +772,7 @@ Public Class ucBackup
             Return False
         Finally
             If (Not fileSystemImage Is Nothing) Then
-                Marshal.ReleaseComObject(fileSystemImage)
+                If Marshal.IsComObject(fileSystemImage) Then Marshal.ReleaseComObject(fileSystemImage)
             End If
         End Try
 
@@ -818,12 +824,12 @@ Public Class ucBackup
             myLogging.LogError(ex, TraceEventType.Error, My.Resources.UnableReadMediaInfo, MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
         Finally
             If (Not discFormatData Is Nothing) Then
-                Marshal.ReleaseComObject(discFormatData)
+                If Marshal.IsComObject(discFormatData) Then Marshal.ReleaseComObject(discFormatData)
                 discFormatData = Nothing
             End If
 
             If (Not fileSystemImage Is Nothing) Then
-                Marshal.ReleaseComObject(fileSystemImage)
+                If Marshal.IsComObject(fileSystemImage) Then Marshal.ReleaseComObject(fileSystemImage)
                 fileSystemImage = Nothing
             End If
         End Try
