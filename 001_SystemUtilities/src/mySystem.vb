@@ -100,7 +100,8 @@ Public Class mySystem
 
     Private Shared Sub OpenWebSite(ByVal itarget As String)
         Try
-            System.Diagnostics.Process.Start(itarget)
+            ' Mono's shell execute reaches no handler for a URL or document; xdg-open is the desktop's.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then System.Diagnostics.Process.Start("xdg-open", """" & itarget & """") Else System.Diagnostics.Process.Start(itarget)
         Catch ex As Exception
             LogError(ex, TraceEventType.Error, mcErrMsgBoxHelpCaption, MessageBoxIcon.Error, MessageBoxButtons.OK)
         End Try
