@@ -16,7 +16,7 @@ Public Class BackupTests
         Directory.CreateDirectory(mySystem.ApplicationWorkingDir)
         Directory.CreateDirectory(mySystem.ApplicationDBPath)
         savedIni = If(File.Exists(iniPath), File.ReadAllText(iniPath), Nothing)
-        Dim tools As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/mysql-tools/"))
+        Dim tools As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(BackupTests).Assembly.Location), "../../../../../stubs/mysql-tools/"))
         File.WriteAllText(iniPath, "[db]" & vbLf & "db=localhost" & vbLf & "[mysql]" & vbLf & "path=" & tools & vbLf)
         File.WriteAllText(Path.Combine(mySystem.ApplicationDBPath, "my.cnf"), "[mysqld]" & vbLf)
         form.Show()
