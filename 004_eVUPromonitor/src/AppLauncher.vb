@@ -12,6 +12,7 @@ Public NotInheritable Class AppLauncher
             Exit Sub
         End If
 
+        TrayComponents.Start()
         Application.Run()
     End Sub
 

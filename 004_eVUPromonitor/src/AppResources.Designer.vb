@@ -43,4 +43,13 @@ Friend Module AppResources
             resourceCulture = value
         End Set
     End Property
+
+    '''<summary>
+    '''  The tray icon: a blank placeholder.
+    '''</summary>
+    Friend ReadOnly Property TrayIcon() As Global.System.Drawing.Icon
+        Get
+            Return CType(ResourceManager.GetObject("TrayIcon", resourceCulture), Global.System.Drawing.Icon)
+        End Get
+    End Property
 End Module

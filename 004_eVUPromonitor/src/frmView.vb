@@ -15,6 +15,8 @@ Public Class frmView
     End Sub
 
     Private Sub btClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
+        ' Clearing the display releases the document's lock.
+        Me.DocDisplay.ClearDisplay()
         Me.Close()
     End Sub
 End Class
