@@ -6,27 +6,11 @@ Imports SystemUtilities
 ''' The actions on a shown document (email, copy, print, Office edit) reach their results and are audited.
 ''' </summary>
 Public Class ActionTests
-    Implements IClassFixture(Of DatabaseFixture), IDisposable
-
-    Private ReadOnly form As New Form With {.Width = 900, .Height = 650}
-    Private ReadOnly display As New ucDisplayManager With {.Dock = DockStyle.Fill}
-    Private ReadOnly folderId As Long
+    Inherits DisplayTestBase
 
     Public Sub New(ByVal db As DatabaseFixture)
-        Dim stamp As String = Now.ToString("yyyy-MM-dd hh:mm:ss")
-        Dim drawer As New folderInfo(New cabInfo("Actions", stamp, "alice").ID, "Drawer", stamp, "alice")
-        folderId = New SubfolderInfo(drawer.ID, "Folder", stamp, "alice").ID
-        form.Controls.Add(display)
-        form.Show()
+        MyBase.New("Actions")
     End Sub
-
-    Private Function Show(ByVal path As String) As docInfo
-        Dim doc As New docInfo(folderId, IO.Path.GetFileName(path), path, mySystem.GetIconIndexValue(IO.Path.GetExtension(path)), "")
-        display.ClearDisplay()
-        display.DisplayDoc = doc
-        Application.DoEvents()
-        Return doc
-    End Function
 
     Private Shared Function Audited(ByVal eventId As Integer, Optional ByVal doc As docInfo = Nothing) As Boolean
         Return CLng(DBTools.ExecScalar("SELECT COUNT(*) FROM audit_trail WHERE event_id = " & eventId &
@@ -102,10 +86,5 @@ Public Class ActionTests
         Dim stored As New Indexing.OfficeIndexing With {.FileName = doc.filepath}
         Assert.Equal("Revised terms" & vbCr, stored.OCROfficeDoc())
         Assert.Equal("Revised terms", display.officeView.officeView.Controls.OfType(Of TextBox).Single().Text)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        display.ClearDisplay()
-        form.Dispose()
     End Sub
 End Class
