@@ -53,6 +53,8 @@ Public Class StartTests
 
     <Fact>
     Public Sub ChangeServerWritesTheIniThatTheStartReads()
+        ' The start (InitDesktop) has made the DB folder before the main window offers Change Server.
+        Directory.CreateDirectory(mySystem.ApplicationDBPath)
         Dim saved As String = If(File.Exists(IniPath), File.ReadAllText(IniPath), Nothing)
         Try
             Using main As New eVU_Pro.frmMain, driver As New DialogDriver(ConnectTo127(port:=3307))
