@@ -211,15 +211,22 @@ Public Class frmAdvancedSearch
         If Not _CurrentCriteria Is Nothing Then
 
             TxtSearchField.Text = _CurrentCriteria.GetSearchString
-            CmbCabinets.SelectedItem = _CurrentCriteria.Cabinet
-            If Not CmbCabinets.SelectedIndex = 0 Then
+            ' The lists hold new objects, so the last cabinet, folder and subfolder are found by ID.
+            For Each cab As cabInfo In CmbCabinets.Items
+                If _CurrentCriteria.Cabinet IsNot Nothing AndAlso cab.ID = _CurrentCriteria.Cabinet.ID Then CmbCabinets.SelectedItem = cab
+            Next
+            If CmbCabinets.SelectedIndex > 0 Then
                 LoadFolders(_CurrentCriteria.Cabinet.ID, True)
-                CmbFolders.SelectedItem = _CurrentCriteria.Folder
+                For Each fld As folderInfo In CmbFolders.Items
+                    If _CurrentCriteria.Folder IsNot Nothing AndAlso fld.ID = _CurrentCriteria.Folder.ID Then CmbFolders.SelectedItem = fld
+                Next
             End If
 
-            If Not CmbFolders.SelectedIndex = 0 Then
+            If CmbFolders.SelectedIndex > 0 Then
                 LoadFolders(_CurrentCriteria.Folder.ID, False)
-                CmbSubFolders.SelectedItem = _CurrentCriteria.subFolder
+                For Each sfld As SubfolderInfo In CmbSubFolders.Items
+                    If _CurrentCriteria.subFolder IsNot Nothing AndAlso sfld.ID = _CurrentCriteria.subFolder.ID Then CmbSubFolders.SelectedItem = sfld
+                Next
             End If
 
             If Not _CurrentCriteria.FromDate = Date.MinValue Then

@@ -82,6 +82,46 @@ Public Class VaultTests
         End Using
     End Sub
 
+    ''' <summary>Opens Advanced Search from the main window, lets fill work the dialog, and accepts it.</summary>
+    Private Shared Sub AdvancedSearch(ByVal main As eVU_Pro.frmMain, ByVal fill As Action(Of eVU_Pro.frmAdvancedSearch))
+        Using driver As New DialogDriver(Sub(f As Form)
+                                             Dim dlg = TryCast(f, eVU_Pro.frmAdvancedSearch)
+                                             If dlg Is Nothing Then Return
+                                             fill(dlg)
+                                             dlg.BtOk.PerformClick()
+                                         End Sub)
+            main.AdvancedSearchMenuItem.PerformClick()
+        End Using
+    End Sub
+
+    ''' <summary>Chooses the list entry as the user does, so that the dialog loads the next list.</summary>
+    Private Shared Sub Choose(ByVal list As ComboBox, ByVal index As Integer)
+        list.SelectedIndex = index
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub AdvancedSearchReopensWithTheLastCriteria()
+        Dim shown As String = Nothing
+        Using main As New eVU_Pro.frmMain
+            AdvancedSearch(main, Sub(d)
+                                     d.ChkUseDate.Checked = True
+                                     d.CmbOperator.SelectedIndex = 1
+                                     d.DateTimePicker1.Value = #4/1/2024#
+                                 End Sub)
+            AdvancedSearch(main, Sub(d) shown = d.CmbOperator.Text & " " & d.DateTimePicker1.Value.ToString("yyyy-MM-dd"))
+            Assert.Equal("On or Before 2024-04-01", shown)
+            Assert.Equal({"Contract", "Invoice March"}, Listed(main))
+            AdvancedSearch(main, Sub(d)
+                                     Choose(d.CmbCabinets, 1)
+                                     Choose(d.CmbFolders, 1)
+                                     Choose(d.CmbSubFolders, 1)
+                                 End Sub)
+            AdvancedSearch(main, Sub(d) shown = d.CmbCabinets.SelectedItem.Description & " > " & d.CmbFolders.SelectedItem.Description & " > " & d.CmbSubFolders.SelectedItem.Description)
+            Assert.Equal("A > Drawer A > Folder A", shown)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SelectingADocumentShowsItAndDeleteRemovesIt()
         Using main As New eVU_Pro.frmMain
