@@ -245,15 +245,15 @@ Public Class ucRepositoryManager
             If TypeOf toDelete.Tag Is cabInfo Then
                 ' The node leaves the tree only when Delete reports success.
                 If CType(toDelete.Tag, cabInfo).Delete Then
-                    repositoryView.Nodes.Remove(toDelete)
+                    toDelete.Remove()
                 End If
             ElseIf TypeOf toDelete.Tag Is folderInfo Then
                 If CType(toDelete.Tag, folderInfo).Delete Then
-                    repositoryView.Nodes.Remove(toDelete)
+                    toDelete.Remove()
                 End If
             ElseIf TypeOf toDelete.Tag Is SubfolderInfo Then
                 If CType(toDelete.Tag, SubfolderInfo).Delete Then
-                    repositoryView.Nodes.Remove(toDelete)
+                    toDelete.Remove()
                 End If
             End If
             fIsChanged = True

@@ -78,6 +78,7 @@ Public Class OptionsTests
             rm.repositoryView.SelectedNode = south
             rm.mnuDeleteNode.PerformClick()
             Assert.Equal(0L, DBTools.ExecScalar("SELECT COUNT(*) FROM repo_node WHERE id IN (" & southId & "," & CType(ledgers.Tag, folderInfo).ID & ")"))
+            Assert.False(root.Nodes.Contains(south))
             Assert.True(rm.IsChanged)
         End Using
         For Each audited As Integer In {9, 12, 16, 15, 10}
