@@ -9,6 +9,7 @@ Public Class frmMain
     Private ScannerStarted As Boolean = False
     Private ucSrch As SystemUtilities.advSearch ' This object contains the "advanced search" criteria
     Private Initial_Run As Boolean = True
+    Private frmSplash As frmAbout
 
     Public Sub New()
 
@@ -33,6 +34,13 @@ Public Class frmMain
 
         ' The splash thread is ended only after the cabinet list, the initial search and the
         ' start audit have finished.
+        ' Under Mono an abort that lands in the splash's painting breaks GDI+, so the splash is
+        ' first closed on its own thread and its thread has ended.
+        Do While ScreenThread.IsAlive AndAlso (frmSplash Is Nothing OrElse Not frmSplash.IsHandleCreated)
+            System.Threading.Thread.Sleep(10)
+        Loop
+        If ScreenThread.IsAlive Then frmSplash.Invoke(New MethodInvoker(AddressOf frmSplash.Close))
+        ScreenThread.Join()
         ScreenThread.Abort()
         ' Startup stops only when both conditions hold.
         If Not mySystem.SystemFull And mySystem.StartUpError Then
@@ -298,11 +306,13 @@ Public Class frmMain
     End Sub
 
     Private Sub ShowLoadScreen()
-        Dim frmSplash As New frmAbout
+        frmSplash = New frmAbout
         Try
             frmSplash.TopMost = True
             frmSplash.ShowDialog()
         Catch ex As Exception
+        Finally
+            frmSplash.Dispose()
         End Try
     End Sub
 #End Region

@@ -70,6 +70,13 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub SplashIsGoneOnceTheMainWindowIsBuilt()
+        Using main As New eVU_Pro.frmMain
+            Assert.Empty(Application.OpenForms.OfType(Of eVU_Pro.frmAbout)())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MainWindowSearchesOnlyWithACabinetAndShowsTheTitle()
         Using empty As New eVU_Pro.frmMain
             Assert.False(empty.SearchButton.Enabled)
