@@ -211,22 +211,15 @@ Public Class frmAdvancedSearch
         If Not _CurrentCriteria Is Nothing Then
 
             TxtSearchField.Text = _CurrentCriteria.GetSearchString
-            ' The lists hold new objects, so the last cabinet, folder and subfolder are found by ID.
-            For Each cab As cabInfo In CmbCabinets.Items
-                If _CurrentCriteria.Cabinet IsNot Nothing AndAlso cab.ID = _CurrentCriteria.Cabinet.ID Then CmbCabinets.SelectedItem = cab
-            Next
+            SelectByID(CmbCabinets, _CurrentCriteria.Cabinet)
             If CmbCabinets.SelectedIndex > 0 Then
                 LoadFolders(_CurrentCriteria.Cabinet.ID, True)
-                For Each fld As folderInfo In CmbFolders.Items
-                    If _CurrentCriteria.Folder IsNot Nothing AndAlso fld.ID = _CurrentCriteria.Folder.ID Then CmbFolders.SelectedItem = fld
-                Next
+                SelectByID(CmbFolders, _CurrentCriteria.Folder)
             End If
 
             If CmbFolders.SelectedIndex > 0 Then
                 LoadFolders(_CurrentCriteria.Folder.ID, False)
-                For Each sfld As SubfolderInfo In CmbSubFolders.Items
-                    If _CurrentCriteria.subFolder IsNot Nothing AndAlso sfld.ID = _CurrentCriteria.subFolder.ID Then CmbSubFolders.SelectedItem = sfld
-                Next
+                SelectByID(CmbSubFolders, _CurrentCriteria.subFolder)
             End If
 
             If Not _CurrentCriteria.FromDate = Date.MinValue Then
@@ -257,6 +250,17 @@ Public Class frmAdvancedSearch
         End If
     End Sub
 
+
+    ''' <summary>
+    ''' The lists hold new cabInfo, folderInfo and SubfolderInfo objects, so the stored one is found
+    ''' by its ID; Nothing, or an ID no longer listed, leaves the selection as it is.
+    ''' </summary>
+    Private Shared Sub SelectByID(ByVal list As ComboBox, ByVal stored As Object)
+        If stored Is Nothing Then Return
+        For Each entry As Object In list.Items
+            If entry.ID = stored.ID Then list.SelectedItem = entry
+        Next
+    End Sub
 
     Private Sub cmbFolders_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbFolders.SelectionChangeCommitted
 

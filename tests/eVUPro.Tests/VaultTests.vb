@@ -88,7 +88,7 @@ Public Class VaultTests
                                              Dim dlg = TryCast(f, eVU_Pro.frmAdvancedSearch)
                                              If dlg Is Nothing Then Return
                                              fill(dlg)
-                                             dlg.BtOk.PerformClick()
+                                             DialogDriver.Accept(dlg)
                                          End Sub)
             main.AdvancedSearchMenuItem.PerformClick()
         End Using
