@@ -104,11 +104,11 @@ Partial Public NotInheritable Class VaultBrowser
             cmd.CommandText &= " AND cab.autoid = @cabinet"
             cmd.Parameters.AddWithValue("@cabinet", criteria.Cabinet.ID)
         End If
-        If criteria.Folder IsNot Nothing Then
+        If criteria.Folder IsNot Nothing AndAlso criteria.Folder.ID > 0 Then
             cmd.CommandText &= " AND drw.autoid = @drawer"
             cmd.Parameters.AddWithValue("@drawer", criteria.Folder.ID)
         End If
-        If criteria.subFolder IsNot Nothing Then
+        If criteria.subFolder IsNot Nothing AndAlso criteria.subFolder.ID > 0 Then
             cmd.CommandText &= " AND fld.autoid = @folder"
             cmd.Parameters.AddWithValue("@folder", criteria.subFolder.ID)
         End If

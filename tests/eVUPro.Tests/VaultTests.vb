@@ -115,10 +115,10 @@ Public Class VaultTests
             AdvancedSearch(main, Sub(d)
                                      Choose(d.CmbCabinets, 1)
                                      Choose(d.CmbFolders, 1)
-                                     Choose(d.CmbSubFolders, 1)
                                  End Sub)
-            AdvancedSearch(main, Sub(d) shown = d.CmbCabinets.SelectedItem.Description & " > " & d.CmbFolders.SelectedItem.Description & " > " & d.CmbSubFolders.SelectedItem.Description)
-            Assert.Equal("A > Drawer A > Folder A", shown)
+            Assert.Equal({"Contract", "Invoice March"}, Listed(main))
+            AdvancedSearch(main, Sub(d) shown = d.CmbCabinets.SelectedItem.Description & " > " & d.CmbFolders.SelectedItem.Description & " > " & d.CmbSubFolders.SelectedIndex)
+            Assert.Equal("A > Drawer A > 0", shown)
         End Using
     End Sub
 
