@@ -10,12 +10,11 @@ Public Class BackupTests
 
     Private ReadOnly form As New Form With {.Width = 700, .Height = 500}
     Private ReadOnly iniPath As String = Path.Combine(mySystem.ApplicationDBPath, "system.ini")
-    Private ReadOnly savedIni As String
+    Private ReadOnly dbFolder As New DBFolderGuard
 
     Public Sub New(ByVal db As DatabaseFixture)
         Directory.CreateDirectory(mySystem.ApplicationWorkingDir)
         Directory.CreateDirectory(mySystem.ApplicationDBPath)
-        savedIni = If(File.Exists(iniPath), File.ReadAllText(iniPath), Nothing)
         Dim tools As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(BackupTests).Assembly.Location), "../../../../../stubs/mysql-tools/"))
         File.WriteAllText(iniPath, "[db]" & vbLf & "db=localhost" & vbLf & "[mysql]" & vbLf & "path=" & tools & vbLf)
         File.WriteAllText(Path.Combine(mySystem.ApplicationDBPath, "my.cnf"), "[mysqld]" & vbLf)
@@ -94,6 +93,6 @@ Public Class BackupTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
-        If savedIni IsNot Nothing Then File.WriteAllText(iniPath, savedIni) Else File.Delete(iniPath)
+        dbFolder.Dispose()
     End Sub
 End Class

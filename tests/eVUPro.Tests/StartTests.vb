@@ -30,8 +30,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub FirstStartAsksForTheServerThenEndsAtTheLicenceRefusal()
-        Dim saved As String = If(File.Exists(IniPath), File.ReadAllText(IniPath), Nothing)
-        If Directory.Exists(mySystem.ApplicationDBPath) Then Directory.Delete(mySystem.ApplicationDBPath, True)
+        Dim dbFolder As New DBFolderGuard
         Try
             Dim app As New eVU_Pro.My.MyApplication
             Dim args As New ApplicationServices.StartupEventArgs(New System.Collections.ObjectModel.ReadOnlyCollection(Of String)(New String() {}))
@@ -47,15 +46,15 @@ Public Class StartTests
             Assert.Contains("server=127.0.0.1;", DBTools.connectionstring)
         Finally
             ResetStart()
-            If saved IsNot Nothing Then File.WriteAllText(IniPath, saved)
+            dbFolder.Dispose()
         End Try
     End Sub
 
     <Fact>
     Public Sub ChangeServerWritesTheIniThatTheStartReads()
         ' The start (InitDesktop) has made the DB folder before the main window offers Change Server.
+        Dim dbFolder As New DBFolderGuard
         Directory.CreateDirectory(mySystem.ApplicationDBPath)
-        Dim saved As String = If(File.Exists(IniPath), File.ReadAllText(IniPath), Nothing)
         Try
             Using main As New eVU_Pro.frmMain, driver As New DialogDriver(ConnectTo127(port:=3307))
                 main.ChangeServerMenuItem.PerformClick()
@@ -65,7 +64,7 @@ Public Class StartTests
             Assert.Equal("127.0.0.1:3307", read.Invoke(Nothing, Nothing))
         Finally
             ResetStart()
-            If saved IsNot Nothing Then File.WriteAllText(IniPath, saved)
+            dbFolder.Dispose()
         End Try
     End Sub
 
