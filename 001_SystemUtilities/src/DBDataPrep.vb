@@ -56,9 +56,10 @@ Public Class DBDataPrep
             proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             proc.Start()
             proc.WaitForExit()
+            Dim exitCode As Integer = proc.ExitCode
             proc.Close()
 
-            Return True
+            Return exitCode = 0
         Catch ex As Exception
             myLogging.LogError(ex, TraceEventType.Error, "Error export database", MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
             Return Nothing

@@ -18,7 +18,7 @@ Public Class DBTools
 
     Public Shared WriteOnly Property ServerString() As String
         Set(ByVal Value As String)
-            CONNECTION_STRING = "user id=root;password= ;database=corruser;server=" + Value + ";allow user variables=true;"
+            CONNECTION_STRING = "user id=root;password= ;database=corruser;" + (New MySqlConnectionStringBuilder With {.Server = Value}).ConnectionString + ";allow user variables=true;"
         End Set
     End Property
 
@@ -38,9 +38,8 @@ Public Class DBTools
         Dim cn As MySqlConnection = Nothing
         Dim cm As MySqlCommand = Nothing
         Dim scn As String = CONNECTION_STRING
-        ' Replace changes every occurrence of "corruser", including a user id with that text, not
-        ' only the database name.
-        scn = scn.Replace("corruser", "mysql")
+        ' Only the database is changed; a user id of corruser stays.
+        scn = scn.Replace("database=corruser", "database=mysql")
         scn = scn.Replace("DB_PASSWORD", pword)
         ' A plain DDL statement needs no user variables, so that option is stripped from this
         ' connection.

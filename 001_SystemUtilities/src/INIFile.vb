@@ -130,7 +130,7 @@ Public Class INIFile
         For Each s As Section In Sections
             If s.Name Is Nothing Then
                 If SectionName Is Nothing Then Return s
-            ElseIf s.Name.ToLower = SectionName.ToLower Then
+            ElseIf SectionName IsNot Nothing AndAlso s.Name.ToLower = SectionName.ToLower Then
                 Return s
             End If
         Next

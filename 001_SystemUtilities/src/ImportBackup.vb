@@ -51,8 +51,10 @@ Public Class ImportBackup
             proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             proc.Start()
             proc.WaitForExit()
+            Dim exitCode As Integer = proc.ExitCode
             proc.Close()
             System.IO.File.Delete(strFile)
+            If exitCode <> 0 Then Return False
         Catch ex As Exception
             myLogging.LogError(ex, TraceEventType.Error, , MessageBoxIcon.Hand, MessageBoxButtons.OK, True, False)
             Return False

@@ -105,8 +105,8 @@ Public Class cabInfo
 
 
         If DBTools.ExecNonQuery(cmdText) Then
-            If DBTools.ExecNonQuery(deleteDocument) Then
-                If DBTools.ExecNonQuery(deleteFiles) Then
+            If DBTools.ExecNonQuery(deleteFiles) Then
+                If DBTools.ExecNonQuery(deleteDocument) Then
                     If DBTools.ExecNonQuery(deleteSearches) Then
                         If DBTools.ExecNonQuery(deleteFolders) Then
                             If DBTools.ExecNonQuery(deleteCabinet) Then

@@ -51,7 +51,7 @@ Public Class clsAutoDownload
             Dim updateinfo() As String = Split(versioninfo, "|")
             If convToNumber(updateinfo(0)) > convToNumber(ProductVersionInfo) Then
                 If MessageBox.Show("Updates detected in version [" & updateinfo(0) & "], proceed to update?", "Software updates", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                    _localPath = Path.Combine(AppTempPath, updateinfo(1))
+                    _localPath = Path.Combine(AppTempPath, Path.GetFileName(updateinfo(1)))
                     Return GetUpdate(RemotePath & updateinfo(1), _localPath)
                 End If
 

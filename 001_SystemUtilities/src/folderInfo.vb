@@ -126,6 +126,7 @@ Public Class folderInfo
                 If blnSuccess = True Then
                     ' f_Desc still holds the old name here, so the audit shows old and new.
                     myLogging.AuditEvent(myLogging.AuditValues.Folder_amended, f_Desc & " renamed to " & NewDesc)
+                    f_Desc = NewDesc
                 End If
                 Return blnSuccess
             End With
@@ -145,7 +146,7 @@ Public Class folderInfo
         ' Each step runs only if the one before succeeded; a failure stops the chain, earlier
         ' deletes stay, and no audit is written.
         If DBTools.ExecNonQuery(str_SELECTMetadataFolder) Then
-            If DBTools.ExecNonQuery(str_SELECTMetadataFolder) Then
+            If DBTools.ExecNonQuery(str_SELECTFolders) Then
                 If DBTools.ExecNonQuery(str_DELETEFolderRights) Then
                     If DBTools.ExecNonQuery(str_DELETEQueryCriteria) Then
                         If DBTools.ExecNonQuery(str_DELETERelatedtable) Then

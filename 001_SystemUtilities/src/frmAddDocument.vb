@@ -759,7 +759,7 @@ Public Class frmAddDocument
         If Not funcErr Then
             createDocRecord()
             Timer1.Enabled = False
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+            If Me.DialogResult <> System.Windows.Forms.DialogResult.Abort Then Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = System.Windows.Forms.DialogResult.Abort
         End If

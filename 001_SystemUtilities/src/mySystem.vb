@@ -212,7 +212,7 @@ Public Class mySystem
             Dim allowedProfiles As String = String.Empty
 
             Dim Dse As New DirectorySearcher
-            Dse.Filter = "(&(objectClass=user)(objectCategory=person)(name=" & Environment.UserName
+            Dse.Filter = "(&(objectClass=user)(objectCategory=person)(name=" & Environment.UserName & "))"
             Dse.PropertiesToLoad.Add("memberOf")
             Dim sr As SearchResult = Dse.FindOne
 

@@ -120,14 +120,14 @@ Public Class ucADNav
          Case OperationMode.CLIENT_ADMIN
             Try
                ' Every check change rewrites the whole table from the current checks: delete all,
-               ' then insert each checked group. Errors are swallowed, so a failure part way can
+               ' then insert each checked group. An error is shown, and a failure part way can
                ' leave the table partly filled.
                DBTools.ExecNonQuery("DELETE FROM client_levels")
                For Each selectedItem As ListViewItem In CheckedGroups(e)
                   DBTools.ExecNonQuery("INSERT INTO client_levels(client_level) VALUES('" & EscapeSql(selectedItem.Text) & "');")
                Next
             Catch ex As Exception
-
+               myLogging.LogError(ex, TraceEventType.Error, "Failed to save the group rights.", MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
             End Try
 
          Case OperationMode.FOLDER_ADMIN
@@ -137,7 +137,7 @@ Public Class ucADNav
                   DBTools.ExecNonQuery("INSERT INTO grouprights(subfolderid, groupname) VALUES(" & m_FolderNode.ID & ",'" & EscapeSql(selectedItem.Text) & "');")
                Next
             Catch ex As Exception
-
+               myLogging.LogError(ex, TraceEventType.Error, "Failed to save the group rights.", MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
             End Try
       End Select
    End Sub

@@ -333,9 +333,9 @@ Public Class ucBackup
             If MagneticRadio.Checked AndAlso ((DestinationTextBox.Text = String.Empty) Or (DestinationTextBox.Text = Nothing)) Then
                 MessageBox.Show(My.Resources.NoBackupLocation, My.Resources.MissingInput, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-                ' Exit Sub inside the Try still runs the Finally block, which restores the cursor
-                ' and raises BackupInProgess(False). The UI has not been disabled yet at this
-                ' point.
+                ' Exit Sub inside the Try still runs the Finally block, which re-enables the
+                ' interface, restores the cursor and raises BackupInProgess(False). The UI has not
+                ' been disabled yet at this point.
                 Exit Sub
             End If
 
@@ -373,12 +373,12 @@ Public Class ucBackup
 
             ' Remove the leftovers
             RemoveBackupFiles()
-
-            ' Reenable the interface
-            SetEnabledStateOfBackupUI(True)
         Catch ex As Exception
             myLogging.LogError(ex, TraceEventType.Error, My.Resources.UnexpectedBackupFailure, MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
         Finally
+            ' Reenable the interface
+            SetEnabledStateOfBackupUI(True)
+
             ' Clean all the temporary files
             If File.Exists(Path.Combine(mySystem.ApplicationWorkingDir, mstrDBArchive)) Then
                 File.Delete(Path.Combine(mySystem.ApplicationWorkingDir, mstrDBArchive))

@@ -79,7 +79,7 @@ Partial Public Class ucImageview
             imgPrintDoc.Center = False
             imgPrintDialog.Document = imgPrintDoc
             imgPrintDialog.PrinterSettings.FromPage = 1
-            imgPrintDialog.PrinterSettings.ToPage = imageView.Images.Count
+            imgPrintDialog.PrinterSettings.ToPage = imgcoll.Count
             If imgPrintDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Try
 
@@ -95,13 +95,13 @@ Partial Public Class ucImageview
                         Dim pageEnd = imgPrintDialog.PrinterSettings.ToPage
                         Dim rangePageCount = pageEnd - pageStart
 
-                        If pageStart > 0 And pageEnd <= imageView.Images.Count() Then
+                        If pageStart > 0 And pageEnd <= imgcoll.Count() Then
 
 
                             Dim j As Integer = 0
                             Dim newImages As New Atalasoft.Imaging.ImageCollection
                             For i As Integer = pageStart - 1 To pageEnd - 1
-                                newImages.Insert(j, imageView.Images(i))
+                                newImages.Insert(j, imgcoll(i))
                                 j += 1
                             Next
 
@@ -112,6 +112,7 @@ Partial Public Class ucImageview
 
 
                     imgPrintDoc.Print()
+                    Return True
                 Catch ex As Exception
                     LogError(ex, TraceEventType.Error, ResourceStrings.GetString(1182933798), MessageBoxIcon.Hand, MessageBoxButtons.OK, True, False)
                 End Try

@@ -23,6 +23,7 @@ Public Class ucOfficeview
 
             Me.officeView.EventsEnabled = True
             Me.officeView.Select()
+            Return True
 
         Catch ex As Exception
 

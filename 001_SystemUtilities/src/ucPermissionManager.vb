@@ -44,6 +44,10 @@ Public Class ucPermissionManager
             DBTools.ExecNonQuery(ResourceStrings.GetString(1182932003) & IIf(Me.chkEnableSysSecurity.Checked, 1, 0) & _
                           ResourceStrings.GetString(1182939627))
             If chkEnableSysSecurity.Checked Then UcADNav1.InitGroups()
+            ' The allow-all boxes show their stored settings once security is on.
+            ignoreevents = True
+            SetOptions()
+            ignoreevents = False
         ElseIf sender Is chkBackupAllowAll Then
 
             DBTools.ExecNonQuery(ResourceStrings.GetString(1182932173) & IIf(Me.chkBackupAllowAll.Checked, 1, 0) & _

@@ -343,7 +343,6 @@ Namespace IFPOWERPOINT.Bridge.Interop
 
     Public Interface Application
         ReadOnly Property Presentations As Presentations
-        ReadOnly Property ActivePresentation As Presentation
         Sub Quit()
     End Interface
 
@@ -423,8 +422,7 @@ Namespace IFPOWERPOINT.Bridge.Interop
         End Sub
 
         Public Function Open(ByVal FileName As String, ByVal [ReadOnly] As Office.MsoTriState, ByVal Untitled As Office.MsoTriState, ByVal WithWindow As Office.MsoTriState) As Presentation Implements Presentations.Open
-            ApplicationClass.Active = New PresentationClass(FileName)
-            Return ApplicationClass.Active
+            Return New PresentationClass(FileName)
         End Function
 
         Public ReadOnly Property Name As String Implements Presentation.Name
@@ -450,26 +448,16 @@ Namespace IFPOWERPOINT.Bridge.Interop
         End Function
 
         Public Sub Close() Implements Presentation.Close
-            If ApplicationClass.Active Is Me Then ApplicationClass.Active = Nothing
         End Sub
     End Class
 
-    ''' <summary>PowerPoint: one application per machine, so every instance shares the active presentation.</summary>
     <ProgId("PowerPoint.Application")>
     Public Class ApplicationClass
         Implements Application
 
-        Friend Shared Active As Presentation
-
         Public ReadOnly Property Presentations As Presentations Implements Application.Presentations
             Get
                 Return New PresentationClass
-            End Get
-        End Property
-
-        Public ReadOnly Property ActivePresentation As Presentation Implements Application.ActivePresentation
-            Get
-                Return Active
             End Get
         End Property
 

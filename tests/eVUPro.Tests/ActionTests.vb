@@ -61,6 +61,9 @@ Public Class ActionTests
             display.DocumentAction(2)
         End Using
         Assert.Equal(2, imagePreview.GetPreviewPageInfo().Length)
+        Using driver As New DialogDriver(AddressOf DialogDriver.Accept)
+            Assert.True(display.imageView.PrintDocument())
+        End Using
     End Sub
 
     <Fact>
@@ -75,6 +78,7 @@ Public Class ActionTests
         End Using
         Dim indexing As New Indexing.OfficeIndexing With {.FileName = path}
         Assert.Equal("First terms" & vbCr, indexing.OCROfficeDoc())
+        Assert.True(display.officeView.Display(path))
 
         Dim doc As docInfo = Show(path)
         Dim editor As TextBox = display.officeView.officeView.Controls.OfType(Of TextBox).Single()

@@ -1,3 +1,4 @@
+Imports System.IO.Packaging
 Imports SystemUtilities
 Imports SystemUtilities.Indexing
 
@@ -59,38 +60,79 @@ Public Class AddDocumentTests
         Assert.Equal(3, prep.PerformSplit(DocumentPrep.eSplitType.nPages, 1).Count)
     End Sub
     <Fact>
-    Public Sub WizardStoresAScannedDocumentThatSearchFindsWithItsReminder()
-        Dim stamp As String = Now.ToString("yyyy-MM-dd hh:mm:ss")
-        Dim cab As New cabInfo("Scans", stamp, "alice")
-        Dim drawer As New folderInfo(cab.ID, "Drawer", stamp, "alice")
-        Dim folder As New SubfolderInfo(drawer.ID, "Folder", stamp, "alice")
+    Public Sub PresentationTextIsIndexedWithItsOneLetterWords()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pptx")
+        Using pkg As Package = Package.Open(path, FileMode.Create)
+            Dim part As PackagePart = pkg.CreatePart(New Uri("/ppt/slides/slide1.xml", UriKind.Relative), "application/vnd.openxmlformats-officedocument.presentationml.slide+xml")
+            Using w As New StreamWriter(part.GetStream())
+                w.Write("<p:sld xmlns:p=""http://schemas.openxmlformats.org/presentationml/2006/main"" xmlns:a=""http://schemas.openxmlformats.org/drawingml/2006/main""><p:cSld><p:spTree><p:sp><p:txBody><a:p><a:r><a:t>Plan A and I agree</a:t></a:r></a:p></p:txBody></p:sp></p:spTree></p:cSld></p:sld>")
+            End Using
+        End Using
+        Assert.Equal(" Plan A and I agree", New OfficeIndexing With {.FileName = path}.OCROfficeDoc())
+        File.Delete(path)
+    End Sub
+
+    ''' <summary>
+    ''' Scans a RECEIPT page through the wizard into the cabinet; fill sets the options before the
+    ''' last Next. The wizard is returned once it has a result. As in the program, the wizard's
+    ''' worker reports back on this (the window's) thread.
+    ''' </summary>
+    Private Shared Function Archive(ByVal cab As cabInfo, ByVal fill As Action(Of frmAddDocument)) As frmAddDocument
         Dim scans As String = IO.Path.Combine(IO.Path.GetTempPath(), "scans-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(scans)
         Page("RECEIPT").Save(IO.Path.Combine(scans, "page1.png"), Imaging.ImageFormat.Png)
         Environment.SetEnvironmentVariable("TWAIN_SCAN_FOLDER", scans)
-        Dim docId As Long
+        Dim wizard As New frmAddDocument
+        Dim previous As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Try
-            Using wizard As New frmAddDocument, driver As New DialogDriver
+            Using driver As New DialogDriver
                 wizard.Show()
                 wizard.rbTWAIN.Checked = True
                 wizard.btNext.PerformClick()
                 wizard.cmbCabinets.SelectedValue = CInt(cab.ID)
                 wizard.btNext.PerformClick()
-                wizard.chkDescription.Checked = True
-                wizard.txtDescription.Text = "Receipt"
-                wizard.chkReminder.Checked = True
-                wizard.dtReminderDate.Value = Today.AddDays(7)
+                fill(wizard)
                 wizard.btNext.PerformClick()
                 Dim until As Date = Now.AddSeconds(60)
                 While wizard.DialogResult = DialogResult.None AndAlso Now < until
                     Application.DoEvents()
                 End While
-                Assert.Equal(DialogResult.OK, wizard.DialogResult)
-                docId = wizard.DocItem.ID
             End Using
         Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(previous)
             Environment.SetEnvironmentVariable("TWAIN_SCAN_FOLDER", Nothing)
         End Try
+        Return wizard
+    End Function
+
+    <Fact>
+    Public Sub WizardReportsAFailedRecordAsAbort()
+        Dim stamp As String = Now.ToString("yyyy-MM-dd HH:mm:ss")
+        Dim cab As New cabInfo("No folders", stamp, "alice")
+        Dim drawer As New folderInfo(cab.ID, "Empty drawer", stamp, "alice")
+        Using log As New ProgramLogGuard, wizard As frmAddDocument = Archive(cab, Sub(w)
+                                                                             End Sub)
+            Assert.Equal(DialogResult.Abort, wizard.DialogResult)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WizardStoresAScannedDocumentThatSearchFindsWithItsReminder()
+        Dim stamp As String = Now.ToString("yyyy-MM-dd hh:mm:ss")
+        Dim cab As New cabInfo("Scans", stamp, "alice")
+        Dim drawer As New folderInfo(cab.ID, "Drawer", stamp, "alice")
+        Dim folder As New SubfolderInfo(drawer.ID, "Folder", stamp, "alice")
+        Dim docId As Long
+        Using wizard As frmAddDocument = Archive(cab, Sub(w)
+                                                      w.chkDescription.Checked = True
+                                                      w.txtDescription.Text = "Receipt"
+                                                      w.chkReminder.Checked = True
+                                                      w.dtReminderDate.Value = Today.AddDays(7)
+                                                  End Sub)
+            Assert.Equal(DialogResult.OK, wizard.DialogResult)
+            docId = wizard.DocItem.ID
+        End Using
 
         Assert.Equal(CInt(folder.ID), DBTools.ExecScalar("SELECT SFID FROM document WHERE DocID = " & docId))
         Assert.Equal(CInt(docId), DBTools.ExecScalar("SELECT documentID FROM tblReminder WHERE eventCode = -2"))

@@ -27,5 +27,7 @@ Public Class IniFileTests
         Assert.Throws(Of ProcessingException)(Function() ini.GetValue("mysql", "path"))
         Assert.Throws(Of InitializationException)(Function() ini.GetValue("db", "port"))
         Assert.Throws(Of InitializationException)(Sub() ini.SetValue("db", "", "x"))
+        ini.SetValue(Nothing, "top", "1")
+        Assert.Equal("1", ini.GetValue(Nothing, "top"))
     End Sub
 End Class

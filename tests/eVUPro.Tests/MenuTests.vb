@@ -34,8 +34,9 @@ Public Class MenuTests
         Dim site As String = Path.Combine(Path.GetTempPath(), "site-" & Guid.NewGuid().ToString("N"))
         Dim temp As String = Path.Combine(Path.GetTempPath(), "updates-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(site)
-        File.WriteAllText(Path.Combine(site, "checkversion.phpupdates.txt"), "9.0.0.0|update.sh")
-        File.WriteAllText(Path.Combine(site, "checkversion.phpupdate.sh"), "echo updated")
+        File.WriteAllText(Path.Combine(site, "checkversion.phpupdates.txt"), "9.0.0.0|files/update.sh")
+        Directory.CreateDirectory(Path.Combine(site, "checkversion.phpfiles"))
+        File.WriteAllText(Path.Combine(site, "checkversion.phpfiles", "update.sh"), "echo updated")
         Dim server As Process = Process.Start(New ProcessStartInfo("python3", "-m http.server 80 --bind 127.0.0.1 --directory " & site) With {.UseShellExecute = False, .RedirectStandardError = True})
         Try
             Threading.Thread.Sleep(1500)
@@ -44,6 +45,7 @@ Public Class MenuTests
             Using driver As New DialogDriver With {.Reply = "Yes"}
                 Assert.True(updater.GetUpdates())
             End Using
+            Assert.Equal(Path.Combine(temp, "update.sh"), updater.LocalPath)
             Assert.Equal("echo updated", File.ReadAllText(updater.LocalPath))
             updater.PrepareForRestart()
             Assert.True(New clsAutoDownload With {.AppTempPath = temp}.CheckForLocalUpdate())

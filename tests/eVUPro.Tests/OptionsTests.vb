@@ -65,6 +65,11 @@ Public Class OptionsTests
             rm.mnuEditNode.PerformClick()
             Handle(rm, "finishEditingNode", rm.repositoryView, New NodeLabelEditEventArgs(year, "2025"))
             Assert.Equal("2025", DBTools.ExecScalar("SELECT name FROM tblsubdir WHERE autoid = " & CType(year.Tag, SubfolderInfo).ID))
+            rm.repositoryView.SelectedNode = ledgers
+            rm.mnuEditNode.PerformClick()
+            Handle(rm, "finishEditingNode", rm.repositoryView, New NodeLabelEditEventArgs(ledgers, "Journals"))
+            Assert.Equal("Journals", ledgers.Text)
+            Assert.InRange(CDate(DBTools.ExecScalar("SELECT created FROM repo_node WHERE id = " & northId)), Now.AddMinutes(-5), Now)
 
             Dim south As TreeNode = AddNode(rm, root, "South")
             rm.repositoryView.ExpandAll()

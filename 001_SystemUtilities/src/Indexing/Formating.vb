@@ -21,7 +21,7 @@ Public Class Formating
             For asciiCode = 65 To 125
                 If (asciiCode > 64 And asciiCode < 91) Or (asciiCode > 94 And asciiCode < 123) Then
                     'handles repetitons "ZZZ" 'Skipping "ww" repetitons since they are often uses as double you.
-                    If asciiCode <> 119 Or asciiCode = 87 Then      'W
+                    If asciiCode <> 119 And asciiCode <> 87 Then      'W
                         sTarget = replaceString(Chr(asciiCode) & Chr(asciiCode) & Chr(asciiCode), Chr(asciiCode), sTarget)
                     End If
                 End If
@@ -29,7 +29,7 @@ Public Class Formating
             For asciiCode = 65 To 122
                 'handles matches
                 If (asciiCode > 64 And asciiCode < 91) Or (asciiCode > 94 And asciiCode < 123) Then
-                    If asciiCode <> 97 Or asciiCode = 105 Or asciiCode = 65 Or asciiCode = 73 Then
+                    If asciiCode <> 97 And asciiCode <> 105 And asciiCode <> 65 And asciiCode <> 73 Then
                         '\sAa \saA \Aa \aA     "Aa"
                         sc1 = " " & Chr(asciiCode) & " "
                         sTarget = replaceString(sc1, String.Empty, sTarget)

@@ -213,12 +213,10 @@ Namespace Indexing
 
                     strName = oPres.Name
 
-                    ' From here on, oPPT is the object returned by CreateObject. The slide loop
-                    ' and the Quit in Finally both go through it.
-                    oPPT = CreateObject("PowerPoint.Application")
-
-                    For Slide = 1 To oPPT.ActivePresentation.Slides.Count
-                        sSlide = oPPT.ActivePresentation.Slides.Item(Slide)
+                    ' A presentation opened without a window is not the active one, so the slides
+                    ' are read from oPres itself.
+                    For Slide = 1 To oPres.Slides.Count
+                        sSlide = oPres.Slides.Item(Slide)
                         For Each sShape In sSlide.Shapes
 
                             ' Pictures, lines and other shapes without a text frame are skipped.
