@@ -24,6 +24,9 @@ Public Class frmAbout
     Public WriteOnly Property IsSplash() As Boolean
         Set(value As Boolean)
             blnIsSplash = value
+            ' Set after the constructor has run, so the timer is started here.
+            isManuallyClosed = value
+            Me.Timer1.Enabled = value
         End Set
     End Property
 

@@ -43,8 +43,9 @@ Public Class frmMain
         ScreenThread.Join()
         ScreenThread.Abort()
         ' Startup stops only when both conditions hold.
+        ' The message loop has not started yet, so the form closes itself once it is shown.
         If Not mySystem.SystemFull And mySystem.StartUpError Then
-            Application.Exit()
+            AddHandler Me.Shown, Sub() Me.Close()
         End If
 
     End Sub
@@ -182,7 +183,6 @@ Public Class frmMain
             If frmServer.ServerPort <> 3306 Then
                 server = server & ":" & CStr(frmServer.ServerPort)
             End If
-            frmServer.Dispose()
             Dim serverSection As Section
             Dim ini As New INIFile
             serverSection = New Section("db")
@@ -198,6 +198,7 @@ Public Class frmMain
             DBTools.ServerString = server
             MessageBox.Show("" & server, "", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+        frmServer.Dispose()
     End Sub
 
     Private Sub EnableSearch(ByVal enable As Boolean)
@@ -214,7 +215,7 @@ Public Class frmMain
         ' The prompt appears only when a local update exists, and No is the default button.
         If updater.CheckForLocalUpdate() AndAlso MessageBox.Show("", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
             updater.CleanRestart()
-            Application.Exit()
+            AddHandler Me.Shown, Sub() Me.Close()
         End If
     End Sub
 

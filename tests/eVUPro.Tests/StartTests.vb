@@ -68,6 +68,58 @@ Public Class StartTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs the window's message loop as the program does; True when the window closed itself, False
+    ''' when it was still open after five seconds.
+    ''' </summary>
+    Private Shared Function ClosesAsItStarts(ByVal main As Form) As Boolean
+        Dim closedItself As Boolean = True
+        Using watchdog As New Timer With {.Interval = 5000}
+            AddHandler watchdog.Tick, Sub()
+                                          closedItself = False
+                                          main.Close()
+                                      End Sub
+            watchdog.Start()
+            Application.Run(main)
+        End Using
+        Return closedItself
+    End Function
+
+    <Fact>
+    Public Sub AcceptedLocalUpdateStartsInPlaceOfTheMainWindow()
+        Dim update As String = Path.Combine(Path.GetTempPath(), "update-" & Guid.NewGuid().ToString("N"))
+        Dim restart As String = Path.Combine(mySystem.ApplicationUpdateDir, "CleanRestart.txt")
+        File.WriteAllText(update, "#!/bin/sh" & vbLf & "touch """ & update & ".ran""" & vbLf)
+        Process.Start("chmod", "+x " & update).WaitForExit()
+        Directory.CreateDirectory(mySystem.ApplicationUpdateDir)
+        File.WriteAllText(restart, update)
+        Try
+            Using driver As New DialogDriver With {.Reply = "Yes"}
+                Assert.True(ClosesAsItStarts(New eVU_Pro.frmMain))
+            End Using
+            Dim until As Date = Now.AddSeconds(10)
+            While Not File.Exists(update & ".ran") AndAlso Now < until
+                Threading.Thread.Sleep(100)
+            End While
+            Assert.True(File.Exists(update & ".ran"))
+        Finally
+            File.Delete(restart)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SplashSetAfterConstructionClosesItself()
+        Using splash As New eVU_Pro.frmAbout With {.IsSplash = True}
+            splash.Timer1.Interval = 10
+            splash.Show()
+            Dim until As Date = Now.AddSeconds(10)
+            While Not splash.IsDisposed AndAlso Now < until
+                Application.DoEvents()
+            End While
+            Assert.True(splash.IsDisposed)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SplashIsGoneOnceTheMainWindowIsBuilt()
         Using main As New eVU_Pro.frmMain
