@@ -349,7 +349,7 @@ internal partial class Module1
         if (handle != 0)
         {
             nint value = new System.IntPtr(handle);
-            return (System.ValueType)GCHandle.FromIntPtr(value);
+            return (System.ValueType)GCHandle.FromIntPtr(value).Target;
         }
         return null;
     }
