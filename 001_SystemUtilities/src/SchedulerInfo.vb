@@ -37,8 +37,8 @@ Public Class SchedulerInfo
       ' The due date is written as yyyy-MM-dd so MySQL reads it as a date literal whatever the
       ' machine's culture is.
       sSQLCommand = Replace(sSQLCommand, "{0}", DueDate.ToString("yyyy-MM-dd"))
-      sSQLCommand = Replace(sSQLCommand, "{2}", EscapeSql(SchedDesc))
       sSQLCommand = Replace(sSQLCommand, "{1}", DocID)
+      sSQLCommand = Replace(sSQLCommand, "{2}", EscapeSql(SchedDesc))
 
       With olConn
          .ConnectionString = DBTools.connectionstring

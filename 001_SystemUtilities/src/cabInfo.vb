@@ -44,6 +44,8 @@ Public Class cabInfo
             cabDesc = Nothing
             create = Nothing
             auth = Nothing
+        Finally
+            CabinetDB.Close()
         End Try
     End Sub
 

@@ -35,7 +35,7 @@ Public Class docInfo
         Dim rawData() As Byte
         Dim filename As String
         Dim fi As FileInfo
-        Dim cm As MySqlCommand
+        Dim cm As MySqlCommand = Nothing
         Try
             fs = New System.IO.FileStream(CurrentDocPath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             lngSize = fs.Length
@@ -91,6 +91,8 @@ Public Class docInfo
 
         Catch ex As Exception
             LogError(ex, TraceEventType.Critical, "Miscellaneous error.", MessageBoxIcon.Hand, MessageBoxButtons.OK, False, False)
+        Finally
+            If cm IsNot Nothing AndAlso cm.Connection IsNot Nothing Then cm.Connection.Close()
         End Try
     End Sub
 #End Region
@@ -316,7 +318,7 @@ Public Class docInfo
         Dim lngSize As Long
         Dim rawData() As Byte
         Dim strFileName As String
-        Dim cm As MySqlCommand
+        Dim cm As MySqlCommand = Nothing
         Try
             ' The stored file name is kept, so a later extract uses the original name whatever
             ' FileName is called. It is Nothing when no content row exists.
@@ -351,6 +353,8 @@ Public Class docInfo
             End With
         Catch ex As Exception
             LogError(ex, TraceEventType.Critical, "Miscellaneous error.", MessageBoxIcon.Hand, MessageBoxButtons.OK, True, False)
+        Finally
+            If cm IsNot Nothing AndAlso cm.Connection IsNot Nothing Then cm.Connection.Close()
         End Try
 
     End Sub

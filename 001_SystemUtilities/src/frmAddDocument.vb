@@ -371,6 +371,11 @@ Public Class frmAddDocument
         Dim dsData As DataSet
         Dim sql As String
 
+        ' A cabinet without folders leaves none selected, and so no subfolders to list.
+        If lstFolders1.SelectedItem Is Nothing Then
+            lstSubFolders.DataSource = Nothing
+            Exit Sub
+        End If
         sql = "SELECT fld_id AS ID, fld_name AS NAME FROM folders " & _
               "WHERE fld_parent = " & CLng(DirectCast(lstFolders1.SelectedItem, DataRowView)(0)).ToString
 
@@ -521,6 +526,12 @@ Public Class frmAddDocument
             Case 0
                 'default continue operations
             Case 1
+                ' The document is stored in a subfolder, so one must be chosen.
+                If lstSubFolders.SelectedItem Is Nothing Then
+                    MessageBox.Show("Please choose a subfolder for the document.", "Subfolder Required", _
+                                    MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    result = False
+                End If
             Case 2
                 'we need to check if any reminders were added in
                 If Me.chkReminder.Checked Then
@@ -533,10 +544,9 @@ Public Class frmAddDocument
                         result = False
                     End If
 
-                    ' DateDiff with DateInterval.Day counts calendar-day boundaries, not elapsed
-                    ' time. An earlier hour today gives 0 and is accepted, and any time yesterday
-                    ' gives -1 and is rejected.
-                    If DateDiff(DateInterval.Day, Now, Me.dtReminderDate.Value) < 0 Then
+                    ' Both dates are taken without their time of day, so an earlier hour today gives
+                    ' 0 and is accepted, and any time yesterday gives -1 and is rejected.
+                    If DateDiff(DateInterval.Day, Today, Me.dtReminderDate.Value.Date) < 0 Then
                         MessageBox.Show("Please enter a reminder date that is greater than or equal to" & _
                                         " today's date.", "Invalid Reminder Date", MessageBoxButtons.OK, _
                                         MessageBoxIcon.Error)
@@ -589,8 +599,8 @@ Public Class frmAddDocument
                                        New IO.FileInfo(CStr(fileCol(p))).Extension), _
                                        CStr(ocrCol(p)))
 
-                ' An ID of 0 counts as a failed record. Abort is set here, but the loop still
-                ' continues with the remaining files and the reminder step.
+                ' An ID of 0 counts as a failed record. Abort is set here, and no reminder or
+                ' further record is made.
                 If document.ID = 0 Or document.ID = 0 Then
                     MessageBox.Show("Document record was not successfully created or there doesn't " & _
                                     "exist a default review profile for this document type; iMonitor will" & _
@@ -599,7 +609,7 @@ Public Class frmAddDocument
                                     MessageBoxIcon.Error)
 
                     Me.DialogResult = System.Windows.Forms.DialogResult.Abort
-
+                    Exit Sub
                 End If
 
                 ' Each document record created by the loop gets its own reminder, all with the
@@ -608,8 +618,8 @@ Public Class frmAddDocument
                     lblStatusInfo.Text = "creating reminder for document..."
                     'we are done with adding the appointment 
                     scheduler = New SchedulerInfo(Me.dtReminderDate.Value, _
-                                                  Replace(Me.cmbReminderDesc.SelectedItem.ToString & _
-                                                          Me.txtOtherReminder.Text, "Other", String.Empty), _
+                                                  If(Me.cmbReminderDesc.SelectedItem.ToString = "Other", Me.txtOtherReminder.Text, _
+                                                     Me.cmbReminderDesc.SelectedItem.ToString), _
                                                           document.ID)
                 End If
 

@@ -64,9 +64,9 @@ Public Class frmRemEdit
         End If
 
         If CheckBox1.Checked = True Then
-            ' DateDiff counts day boundaries crossed, so any time today gives 0 and passes. Only
-            ' earlier days are rejected.
-            If DateDiff(DateInterval.Day, Now, dtReminderDate.Value) < 0 Then
+            ' Both dates are taken without their time of day, so any time today gives 0 and passes.
+            ' Only earlier days are rejected.
+            If DateDiff(DateInterval.Day, Today, dtReminderDate.Value.Date) < 0 Then
                 MessageBox.Show("The date in the past cannot be chosen!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If

@@ -29,7 +29,7 @@ Public Class frmSysAdmin
 
     If _SetUE = 0 Then
       Exit Sub
-    ElseIf _SetUE = 1 And mGetUserLocal() = 0 Then
+    ElseIf _SetUE = 1 AndAlso mGetUserLocal() = 0 Then
       Me.MainTabControl.TabPages.Remove(PermissionsTab)
       Me.MainTabControl.TabPages.Remove(AuditTab)
       Me.MainTabControl.TabPages.Remove(LicenseTab)
@@ -88,7 +88,7 @@ Public Class frmSysAdmin
                         For Each GrpProp As String In objResult.Properties(strProp)(i).ToString.Split(","c)
                             If GrpProp.ToLower.StartsWith(ResourceStrings.GetString(1182946493)) Then
                                 '// Build String
-                                If Not strUsers.Contains(GrpProp.Replace(ResourceStrings.GetString(1182946468), String.Empty)) Then
+                                If Not strUsers.Contains(ResourceStrings.GetString(1182955688) & GrpProp.Replace(ResourceStrings.GetString(1182946468), String.Empty).Replace("'", "''") & ResourceStrings.GetString(1182944082)) Then
                                     ' Quotes are doubled because the names go into a literal in
                                     ' the query text. The final character of the list is dropped
                                     ' before the query, so with no matching groups Substring

@@ -44,7 +44,7 @@ Public Class myLogging
                                Optional ByVal ShowDebugInfo As Boolean = False)
 
         Try
-            If Not (traceLevel = TraceEventType.Information) Or Not (traceLevel = TraceEventType.Warning) Then
+            If Not (traceLevel = TraceEventType.Information) And Not (traceLevel = TraceEventType.Warning) Then
                 My.Application.Log.WriteException(inboundEX, traceLevel, inboundEX.Message)
             End If
 

@@ -130,6 +130,9 @@ Public Class mySystem
             If Not ConnectToServer() Then
                 Directory.Delete(ApplicationDBPath)
                 Application.Exit()
+                ' No message loop runs yet, so the start is ended through StartUpError.
+                noStartup = True
+                Exit Function
             End If
         End If
 
@@ -190,6 +193,7 @@ Public Class mySystem
         Else
             MessageBox.Show("No connection, the application is not capable of opening the connection to the server, try manually", _
                             "Info", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            mySrv.Dispose()
             Return False
         End If
 
@@ -223,7 +227,7 @@ Public Class mySystem
                         If prName.ToLower.StartsWith("memberof") Then
                             For Each ist As String In .Properties(prName)(iP).ToString.Split(",")
                                 If ist.ToLower.StartsWith("cn=") Then
-                                    If Not allowedProfiles.Contains(ist.Replace("CN=", String.Empty)) Then
+                                    If Not allowedProfiles.Contains("<" + ist.Replace("CN=", String.Empty) + ">") Then
                                         allowedProfiles = allowedProfiles + "<" + ist.Replace("CN=", String.Empty) + ">,"
                                     End If
                                 Else

@@ -473,8 +473,6 @@ Public Class ucBackup
             ' stop burning disc
             BurnWorker.CancelAsync()
         Else
-            mbBackupCreation = True
-
             ' Get backup free disk space
             GetAvailableFreeSpace()
 
@@ -484,6 +482,8 @@ Public Class ucBackup
 
             ' start backup in a new thread
             BurnWorker.RunWorkerAsync(burnData)
+            ' Set once the worker runs, so a failure before it leaves no burn marked as running.
+            mbBackupCreation = True
 
             ' Wait for the backup to be done
             While mbBackupCreation

@@ -37,9 +37,14 @@ Public Class AddDocumentTests
 
     <Fact>
     Public Sub OcrOfATwoPageTiffHoldsBothPages()
-        Dim ocr As New ImageIndexing With {.FileName = IO.Path.Combine("data", "two-pages.tif")}
+        Dim tiff As String = IO.Path.Combine("data", "two-pages.tif")
+        Dim ocr As New ImageIndexing With {.FileName = tiff}
+        Dim pageFiles As Integer = Directory.GetFiles(mySystem.ApplicationWorkingDir, "*.tif").Length
         Dim text As String = ocr.GetOCR()
         Assert.Matches("Page one.*<Page>.*Page two.*<Page>", text)
+        Assert.Equal(pageFiles, Directory.GetFiles(mySystem.ApplicationWorkingDir, "*.tif").Length)
+        Using alone As New FileStream(tiff, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+        End Using
     End Sub
 
     <Fact>
@@ -58,6 +63,12 @@ Public Class AddDocumentTests
             End Using
         Next
         Assert.Equal(3, prep.PerformSplit(DocumentPrep.eSplitType.nPages, 1).Count)
+
+        Dim leadingBlanks As New Atalasoft.Imaging.Workspace
+        For Each word As String In {Nothing, "FIRST", Nothing, Nothing, "SECOND"}
+            leadingBlanks.Images.Add(New Atalasoft.Imaging.AtalaImage(Saved(Page(word)), 0, Nothing))
+        Next
+        Assert.Equal(2, New DocumentPrep With {.ImgInfo = leadingBlanks}.PerformSplit(DocumentPrep.eSplitType.blankPage).Count)
     End Sub
     <Fact>
     Public Sub PresentationTextIsIndexedWithItsOneLetterWords()
@@ -72,48 +83,17 @@ Public Class AddDocumentTests
         File.Delete(path)
     End Sub
 
-    ''' <summary>
-    ''' Scans a RECEIPT page through the wizard into the cabinet; fill sets the options before the
-    ''' last Next. The wizard is returned once it has a result. As in the program, the wizard's
-    ''' worker reports back on this (the window's) thread.
-    ''' </summary>
-    Private Shared Function Archive(ByVal cab As cabInfo, ByVal fill As Action(Of frmAddDocument)) As frmAddDocument
-        Dim scans As String = IO.Path.Combine(IO.Path.GetTempPath(), "scans-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(scans)
-        Page("RECEIPT").Save(IO.Path.Combine(scans, "page1.png"), Imaging.ImageFormat.Png)
-        Environment.SetEnvironmentVariable("TWAIN_SCAN_FOLDER", scans)
-        Dim wizard As New frmAddDocument
-        Dim previous As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
-        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        Try
-            Using driver As New DialogDriver
-                wizard.Show()
-                wizard.rbTWAIN.Checked = True
-                wizard.btNext.PerformClick()
-                wizard.cmbCabinets.SelectedValue = CInt(cab.ID)
-                wizard.btNext.PerformClick()
-                fill(wizard)
-                wizard.btNext.PerformClick()
-                Dim until As Date = Now.AddSeconds(60)
-                While wizard.DialogResult = DialogResult.None AndAlso Now < until
-                    Application.DoEvents()
-                End While
-            End Using
-        Finally
-            Threading.SynchronizationContext.SetSynchronizationContext(previous)
-            Environment.SetEnvironmentVariable("TWAIN_SCAN_FOLDER", Nothing)
-        End Try
-        Return wizard
-    End Function
-
     <Fact>
-    Public Sub WizardReportsAFailedRecordAsAbort()
+    Public Sub WizardAsksForASubfolderWhenTheDrawerHasNone()
         Dim stamp As String = Now.ToString("yyyy-MM-dd HH:mm:ss")
         Dim cab As New cabInfo("No folders", stamp, "alice")
         Dim drawer As New folderInfo(cab.ID, "Empty drawer", stamp, "alice")
-        Using log As New ProgramLogGuard, wizard As frmAddDocument = Archive(cab, Sub(w)
-                                                                             End Sub)
-            Assert.Equal(DialogResult.Abort, wizard.DialogResult)
+        Using wizard As New frmAddDocument, driver As New DialogDriver
+            wizard.Show()
+            wizard.btNext.PerformClick()
+            wizard.cmbCabinets.SelectedValue = CInt(cab.ID)
+            wizard.btNext.PerformClick()
+            Assert.Equal({"Subfolder Required"}, driver.Captions)
         End Using
     End Sub
 
@@ -123,16 +103,33 @@ Public Class AddDocumentTests
         Dim cab As New cabInfo("Scans", stamp, "alice")
         Dim drawer As New folderInfo(cab.ID, "Drawer", stamp, "alice")
         Dim folder As New SubfolderInfo(drawer.ID, "Folder", stamp, "alice")
+        Dim scans As String = IO.Path.Combine(IO.Path.GetTempPath(), "scans-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(scans)
+        Page("RECEIPT").Save(IO.Path.Combine(scans, "page1.png"), Imaging.ImageFormat.Png)
+        Environment.SetEnvironmentVariable("TWAIN_SCAN_FOLDER", scans)
         Dim docId As Long
-        Using wizard As frmAddDocument = Archive(cab, Sub(w)
-                                                      w.chkDescription.Checked = True
-                                                      w.txtDescription.Text = "Receipt"
-                                                      w.chkReminder.Checked = True
-                                                      w.dtReminderDate.Value = Today.AddDays(7)
-                                                  End Sub)
-            Assert.Equal(DialogResult.OK, wizard.DialogResult)
-            docId = wizard.DocItem.ID
-        End Using
+        Try
+            Using wizard As New frmAddDocument, driver As New DialogDriver
+                wizard.Show()
+                wizard.rbTWAIN.Checked = True
+                wizard.btNext.PerformClick()
+                wizard.cmbCabinets.SelectedValue = CInt(cab.ID)
+                wizard.btNext.PerformClick()
+                wizard.chkDescription.Checked = True
+                wizard.txtDescription.Text = "Receipt"
+                wizard.chkReminder.Checked = True
+                wizard.dtReminderDate.Value = Today.AddDays(7)
+                wizard.btNext.PerformClick()
+                Dim until As Date = Now.AddSeconds(60)
+                While wizard.DialogResult = DialogResult.None AndAlso Now < until
+                    Application.DoEvents()
+                End While
+                Assert.Equal(DialogResult.OK, wizard.DialogResult)
+                docId = wizard.DocItem.ID
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("TWAIN_SCAN_FOLDER", Nothing)
+        End Try
 
         Assert.Equal(CInt(folder.ID), DBTools.ExecScalar("SELECT SFID FROM document WHERE DocID = " & docId))
         Assert.Equal(CInt(docId), DBTools.ExecScalar("SELECT documentID FROM tblReminder WHERE eventCode = -2"))

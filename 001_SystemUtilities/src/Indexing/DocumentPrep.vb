@@ -68,7 +68,8 @@ Public Class DocumentPrep
                     If Not isBlank(anImage, SplitType) Then
                         wTempfile.Images.Add(anImage)
                     Else
-                        wsImages.Add(wTempfile)
+                        ' A leading blank page, or a second blank in a row, starts no empty part.
+                        If wTempfile.Images.Count > 0 Then wsImages.Add(wTempfile)
                         wTempfile = New Workspace
                     End If
                 End If

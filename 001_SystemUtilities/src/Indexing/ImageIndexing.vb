@@ -64,6 +64,7 @@ Public Class ImageIndexing
                 If Not tifPages Is Nothing Then
                     For iPage = 1 To tifPages.Count  ' get text on each page of animage file
                         pagestr = pagestr & ocrPG(CStr(tifPages(iPage))) & "<Page>"
+                        IO.File.Delete(CStr(tifPages(iPage)))
                     Next
                     If IO.File.Exists(FileName) Then
                         IO.File.Delete(FileName)
@@ -140,6 +141,8 @@ Public Class ImageIndexing
             End Select
         Catch ex As Exception
             Return Nothing
+        Finally
+            strm.Close()
         End Try
         Try  ' Save doc to a TEMP location
             Encoder.Compression = TiffCompression.Default
@@ -164,6 +167,7 @@ Public Class ImageIndexing
             ConvToTIFFOnce = tiffPath
 
         Catch exx As Exception
+            If strmTgt IsNot Nothing Then strmTgt.Close()
             myLogging.LogError(exx, TraceEventType.Critical, , MessageBoxIcon.Hand, MessageBoxButtons.OK, True, False)
             Return Nothing
         End Try

@@ -24,11 +24,12 @@ Namespace Indexing
 
         ''' <summary>
         ''' Picks the extractor from the icon index of the lower-cased extension. An index with no
-        ''' Case leaves _returnvalue as it was, so on a reused instance the previous file's text is
-        ''' returned again. Every result, even an empty one, goes through Formating.reFormatString.
+        ''' Case gives an empty string. Every result, even an empty one, goes through
+        ''' Formating.reFormatString.
         ''' </summary>
         Public Function OCROfficeDoc() As String
             Dim fi As System.IO.FileInfo = New FileInfo(_filename)
+            _returnvalue = String.Empty
             Select Case mySystem.GetIconIndexValue(fi.Extension.ToLower)
 
                 Case 3
