@@ -23,6 +23,7 @@ Public Class frmMain
 
         DocView.StartPosition = FormStartPosition.CenterScreen
         DocView.ShowDialog(Me)
+        DocView.Dispose()
     End Sub
 #End Region
 
