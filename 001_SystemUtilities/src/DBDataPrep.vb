@@ -95,11 +95,12 @@ Public Class DBDataPrep
                 zip1.Encryption = EncryptionAlgorithm.WinZipAes256
                 zip1.AddFile(_exportdb, String.Empty)
 
-                zip1.Comment = "Archived on: " & Date.Now.ToString("dd/MMM/yyyy hh:mm:ss")
+                zip1.Comment = "Archived on: " & Date.Now.ToString("dd/MMM/yyyy HH:mm:ss")
                 zip1.Save(_zipFile)
             End Using
             Return True
         Catch ex As Exception
+            myLogging.LogError(ex, TraceEventType.Error, "Error archive database", MessageBoxIcon.Error, MessageBoxButtons.OK, True, False)
             Return Nothing
         End Try
 

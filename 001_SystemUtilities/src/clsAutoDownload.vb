@@ -93,7 +93,7 @@ Public Class clsAutoDownload
                 length = objReader.Read(buffer, 0, bufferlen)
                 If length <= 0 Then Exit Do
                 objWriter.Write(buffer, 0, length)
-                downloadcount += bufferlen
+                downloadcount += length
                 If downloadcount < p.GetProgressBar().Maximum Then p.GetProgressBar().Value = downloadcount
                 Application.DoEvents()
             Loop
@@ -106,6 +106,7 @@ Public Class clsAutoDownload
         Finally
             If objReader IsNot Nothing Then objReader.Dispose()
             If objWriter IsNot Nothing Then objWriter.Dispose()
+            p.Dispose()
         End Try
     End Function
 

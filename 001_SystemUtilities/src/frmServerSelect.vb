@@ -69,6 +69,8 @@ Public Class frmServerSelect
         If CustomPortRadio.Checked Then
             ' The value is bounded by the control's Maximum of 50000.
             _ServerPort = CType(PortUpDown.Value, Long)
+        Else
+            _ServerPort = 3306
         End If
         ' Now we need to set the dialog results to OK so that the login screen is shown
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -355,6 +355,7 @@ Public Class mySystem
             ans = True
         End If
 
+        If Officekey IsNot Nothing Then Officekey.Close()
         objs.Close()
 
         Return ans

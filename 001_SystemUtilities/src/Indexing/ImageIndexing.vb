@@ -140,6 +140,7 @@ Public Class ImageIndexing
                     atximg = GetGrayScaleImage(dec.Read(strm, Nothing))
             End Select
         Catch ex As Exception
+            myLogging.LogError(ex, TraceEventType.Critical, , MessageBoxIcon.Hand, MessageBoxButtons.OK, True, False)
             Return Nothing
         Finally
             strm.Close()
