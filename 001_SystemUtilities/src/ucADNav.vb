@@ -62,6 +62,8 @@ Public Class ucADNav
       Dim olDSearcher As DirectorySearcher
       Dim olResult As SearchResult
       Dim olADItem As ListViewItem
+      ' A later call, for another subfolder, lists the groups afresh.
+      ADList.Items.Clear()
       Try
          olDEntry = New DirectoryEntry("LDAP://" & Environment.UserDomainName & String.Empty)
          olDSearcher = New DirectorySearcher(olDEntry)
