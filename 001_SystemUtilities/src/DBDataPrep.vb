@@ -38,7 +38,7 @@ Public Class DBDataPrep
     Private Function mysqlDump() As Boolean
         Dim proc As New Process
         Dim myFormat As String = "--defaults-extra-file=""{0}"" --result-file={1} {2} --user=""{3}"""
-        Dim cmdline As String = String.Format(myFormat, "my.cnf", """" & _exportdb & """", "--compact --skip-extended-insert --opt", "root")
+        Dim cmdline As String = String.Format(myFormat, "my.cnf", DQ & _exportdb & DQ, "--compact --skip-extended-insert --opt", "root")
         Dim batchfile As String = Combine(mySystem.ApplicationWorkingDir, "temp.bat")
 
         Try

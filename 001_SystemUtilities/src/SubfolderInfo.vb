@@ -134,12 +134,12 @@ Public Class SubfolderInfo
    ''' leaves the earlier deletes in place.
    ''' </summary>
    Public Function Delete() As Boolean
-      Dim strDeleteFolderMap As Object = "DELETE FROM foldermapping WHERE subFolderID = " & m_ID & ";"
+      Dim strDeleteFolderMap As String = "DELETE FROM foldermapping WHERE subFolderID = " & m_ID & ";"
       ' Must run before the documents are deleted, because its subquery finds the documents by
       ' subfolder.
-      Dim strDeleteDocUsers As Object = "DELETE FROM docrights WHERE objid IN (SELECT objid FROM objects WHERE subfolderid = " & m_ID & ");"
-      Dim strDeleteObjects As Object = "DELETE FROM objects WHERE subfolderid = " & m_ID
-      Dim strDeleteSubFolder As Object = "DELETE FROM subfolders WHERE subfolderid = " & m_ID
+      Dim strDeleteDocUsers As String = "DELETE FROM docrights WHERE objid IN (SELECT objid FROM objects WHERE subfolderid = " & m_ID & ");"
+      Dim strDeleteObjects As String = "DELETE FROM objects WHERE subfolderid = " & m_ID
+      Dim strDeleteSubFolder As String = "DELETE FROM subfolders WHERE subfolderid = " & m_ID
 
       Delete = False
 

@@ -19,8 +19,7 @@ Public Class advSearch
 
     Public ReadOnly Property BuildTerm() As String
         Get
-            Dim FT As String = GenerateTerm()
-            Return FT
+            Return GenerateTerm()
         End Get
     End Property
 

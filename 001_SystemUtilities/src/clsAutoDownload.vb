@@ -42,7 +42,6 @@ Public Class clsAutoDownload
     End Sub
     Public Function GetUpdates() As Boolean
 
-        Dim approot As String = System.Reflection.Assembly.GetEntryAssembly.GetName.Name
         Dim wc As New WebClient
         Dim versioninfo As String
         Try

@@ -80,9 +80,8 @@ Public Class docInfo
                 .Parameters.AddWithValue("rv", 0)
                 .Parameters("rv").Direction = ParameterDirection.Output
                 Dim rv As Integer = .ExecuteScalar
-                ' (rv = 0) = False reduces to rv <> 0. A 0 from Nothing or a failed insert skips
-                ' the load and the audit event.
-                If rv = 0 = False Or rv = 0 = False Then
+                ' A 0 from Nothing or a failed insert skips the load and the audit event.
+                If rv <> 0 Then
                     LoadDocinfo(rv)
                     AuditEvent(AuditValues.Document_added, docDescription + " Added to Database")
                 End If
@@ -206,7 +205,6 @@ Public Class docInfo
         Dim outstream As FileStream = Nothing
         Dim rawdata As Byte()
         Dim lngSize As Integer
-        Dim i As Integer
         Dim workingfoldername As String
         Dim filename As String
 
@@ -224,8 +222,7 @@ Public Class docInfo
                             ' the ReDim is dropped. For example, a 101-element array with
                             ' file_size 100 writes 100 bytes.
                             lngSize = CInt(.Item("file_size"))
-                            ' i is never assigned, so it is 0 and this reads the same first row.
-                            filename = _ds.Tables(0).Rows(i).Item("file_name")
+                            filename = .Item("file_name")
                             file = New System.IO.FileInfo(Path.Combine(workingfoldername, filename))
                             ' OpenWrite does not truncate, so an older, longer file would keep its
                             ' trailing bytes unless it is deleted first.
@@ -291,7 +288,7 @@ Public Class docInfo
             Return True
         Else
             ' The holder is compared to UserID without regard to case.
-            If userLocked.ToString.ToUpper = UserID.ToUpper = True Then
+            If userLocked.ToString.ToUpper = UserID.ToUpper Then
                 Return True
             Else
                 Return False
@@ -304,8 +301,8 @@ Public Class docInfo
     ''' </summary>
     Public Sub UnLock(ByVal UserID As String)
         Dim userLocked As String = DBTools.ExecScalar("SELECT UserID FROM FileLock WHERE DocID= " + _DocId.ToString + String.Empty)
-        If userLocked Is Nothing = False Then
-            If userLocked.ToString.ToUpper = UserID.ToUpper = True Then
+        If userLocked IsNot Nothing Then
+            If userLocked.ToString.ToUpper = UserID.ToUpper Then
                 DBTools.ExecNonQuery("DELETE FROM filelock Where DocID= " + _DocId.ToString + String.Empty)
             End If
         End If

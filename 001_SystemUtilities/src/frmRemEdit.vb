@@ -71,7 +71,7 @@ Public Class frmRemEdit
                 Exit Sub
             End If
             ' The "/" in the format becomes the current culture's date separator.
-            _ReminderDate = dtReminderDate.Value.ToString("MM/dd/yyyy")
+            _ReminderDate = dtReminderDate.Value.ToString(DATE_FORMAT)
         End If
 
         ' Setting DialogResult closes the modal dialog.

@@ -67,7 +67,6 @@ Public Class frmSysAdmin
             Dim RtnVal As Integer
 
             '// Strings
-            Dim strProps As String = String.Empty
             Dim strUser As String = System.Environment.UserName
 
             '// Search For Current User
@@ -76,9 +75,6 @@ Public Class frmSysAdmin
             Searcher.PropertiesToLoad.Add(ResourceStrings.GetString(1182946433))
 
             Dim objResult As DirectoryServices.SearchResult = Searcher.FindOne
-
-            '//Get User Groups
-            Dim sbUserGroups As New System.Text.StringBuilder
 
             '// Iterate Through Search Properties
             For Each strProp As String In objResult.Properties.PropertyNames

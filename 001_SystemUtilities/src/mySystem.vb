@@ -221,7 +221,6 @@ Public Class mySystem
             Dim sr As SearchResult = Dse.FindOne
 
             With sr
-                Dim sumProps As New System.Text.StringBuilder
                 For Each prName As String In .Properties.PropertyNames
                     For iP As Integer = 0 To .Properties(prName).Count - 1
                         If prName.ToLower.StartsWith("memberof") Then

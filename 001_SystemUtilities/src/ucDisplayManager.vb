@@ -29,7 +29,7 @@ Public Class ucDisplayManager
             File.SetAttributes(doPath, FileAttributes.Normal)
 
             'call the close action (if an office doc is open)
-            If Not selectedUC Is Nothing = True And TypeOf selectedUC Is ucOfficeview Then
+            If TypeOf selectedUC Is ucOfficeview Then
                 ' The previous office document is closed before renderDocument loads the new path
                 ' into the same office viewer.
                 CType(selectedUC, ucOfficeview).closeDocument()

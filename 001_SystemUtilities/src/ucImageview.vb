@@ -93,7 +93,6 @@ Partial Public Class ucImageview
                         ' pages.
                         Dim pageStart = imgPrintDialog.PrinterSettings.FromPage
                         Dim pageEnd = imgPrintDialog.PrinterSettings.ToPage
-                        Dim rangePageCount = pageEnd - pageStart
 
                         If pageStart > 0 And pageEnd <= imgcoll.Count() Then
 

@@ -98,7 +98,7 @@ Public Class ucReminderView
     ''' </summary>
     Private Sub OnMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lstReminderList.MouseDown
 
-        If e.Button = System.Windows.Forms.MouseButtons.Right And lstReminderList.GetItemAt(e.X, e.Y) Is Nothing = False Then
+        If e.Button = System.Windows.Forms.MouseButtons.Right And lstReminderList.GetItemAt(e.X, e.Y) IsNot Nothing Then
             lstReminderList.GetItemAt(e.X, e.Y).Selected = True
         End If
 

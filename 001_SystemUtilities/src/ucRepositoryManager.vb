@@ -161,7 +161,7 @@ Public Class ucRepositoryManager
                 mnuAddNode.Visible = False
                 mnuEditNode.Visible = True
                 mnuDeleteNode.Visible = True
-                mnuConfigSec.Visible = CBool(IIf(DBTools.ExecScalar("SELECT status FROM security_u WHERE nodeID=" & CType(repositoryView.SelectedNode.Tag, SubfolderInfo).ID) = 0, False, True))
+                mnuConfigSec.Visible = DBTools.ExecScalar("SELECT status FROM security_u WHERE nodeID=" & CType(repositoryView.SelectedNode.Tag, SubfolderInfo).ID) <> 0
                 mnuSep1.Visible = False
                 mnuSep2.Visible = True
 
@@ -180,20 +180,20 @@ Public Class ucRepositoryManager
             ' A parent with no Tag is the root, so the new entry is a cabinet. Otherwise the
             ' parent's Tag type decides between drawer and folder.
             If objParent Is Nothing Then
-                nc = New cabInfo(strName, Now.ToString("yyyy-MM-dd HH:mm:ss"), System.Environment.UserName)
+                nc = New cabInfo(strName, Now.ToString(mcDateTimeString), System.Environment.UserName)
                 repositoryView.SelectedNode.Tag = nc
                 repositoryView.SelectedNode.Text = nc.Description
                 repositoryView.SelectedNode.SelectedImageIndex = 1
                 repositoryView.SelectedNode.ImageIndex = 1
             Else
                 If TypeOf objParent Is cabInfo Then
-                    nf = New folderInfo(CType(objParent, cabInfo).ID, strName, Now.ToString("yyyy-MM-dd HH:mm:ss"), System.Environment.UserName)
+                    nf = New folderInfo(CType(objParent, cabInfo).ID, strName, Now.ToString(mcDateTimeString), System.Environment.UserName)
                     repositoryView.SelectedNode.Tag = nf
                     repositoryView.SelectedNode.Text = nf.Description
                     repositoryView.SelectedNode.SelectedImageIndex = 2
                     repositoryView.SelectedNode.ImageIndex = 2
                 ElseIf TypeOf objParent Is folderInfo Then
-                    ns = New SubfolderInfo(CType(objParent, folderInfo).ID, strName, Now.ToString("yyyy-MM-dd HH:mm:ss"), System.Environment.UserName)
+                    ns = New SubfolderInfo(CType(objParent, folderInfo).ID, strName, Now.ToString(mcDateTimeString), System.Environment.UserName)
                     repositoryView.SelectedNode.Tag = ns
                     repositoryView.SelectedNode.Text = ns.Description
                     repositoryView.SelectedNode.SelectedImageIndex = 3

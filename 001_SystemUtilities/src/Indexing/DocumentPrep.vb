@@ -33,7 +33,7 @@ Public Class DocumentPrep
                     Dim histo As New Histogram(atxImg)
                     Dim thresholds() As Integer = histo.GetDocumentHistogram
                     Dim tenths As Single = (thresholds(0) + thresholds(1)) * 0.005F
-                    Return CType(thresholds(0) < tenths, Boolean)
+                    Return thresholds(0) < tenths
                 Case Else
                     'do nothing right now for other page split types
             End Select
@@ -48,8 +48,6 @@ Public Class DocumentPrep
         Dim sTempName As String
         Dim wTempfile As New Workspace
         Dim wsImages As New Collection 'collection of wspaces
-        Dim TiffFile As New TiffFile
-        Dim imgColl As New Collection
         Dim count As Integer = 1
         Try
             For Each anImage As AtalaImage In m_ImgInfo.Images
@@ -82,8 +80,7 @@ Public Class DocumentPrep
                 tempSplitColl.Add(sTempName)
             Next
 
-            PerformSplit_Private = tempSplitColl
-            Exit Function
+            Return tempSplitColl
         Catch ex As Exception
             Throw New Exception(My.Resources.Str136, ex)
         End Try

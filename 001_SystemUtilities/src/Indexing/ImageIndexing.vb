@@ -15,10 +15,7 @@ Public Class ImageIndexing
     Private m_Filename As String
 
     Private Function ocrPG(ByVal sFileName As String) As String
-        Dim LastCharRight As Integer = 0
-        Dim LastCharTop As Integer = 0
         Dim sReturn As String
-        Dim LineNo As Integer = 0
         Dim tmpStr As String = String.Empty
         Try
             Dim Last_OutputChar As clrClassLib.outputChar = Nothing
@@ -51,11 +48,9 @@ Public Class ImageIndexing
         End Try
     End Function
     Public Function GetOCR() As String
-        Dim sTemp As String = String.Empty
         Dim tifPages As Collection
         Dim FileName As String
         Dim iPage As Integer
-        Dim olist As New Collection
         Dim pagestr As String = Nothing
         FileName = ConvToTIFFOnce(m_Filename)
         If Not FileName = Nothing Then
