@@ -43,7 +43,7 @@ Public Class ImportBackup
             End If
             Using myStr As New System.IO.StreamWriter(strFile)
                 myStr.Write(DQ & mySystem.GetMySQLPATH & "mysql" & DQ & " /u=root /p " & _
-                    String.Format(My.Resources.Str33, DB_Name, m_PW, DQ & m_BackupFile & DQ))
+                    String.Format(My.Resources.MysqlRestoreArguments, DB_Name, m_PW, DQ & m_BackupFile & DQ))
             End Using
             proc.StartInfo.FileName = strFile
             ' Mono cannot run a batch file; sh runs the same command line.

@@ -23,7 +23,7 @@ Public Class frmRemEdit
             _ReminderID = value
             ' Setting the ID reloads both fields from the database, so set it before the dialog is
             ' shown.
-            FillRemidnerDate(_ReminderID)
+            FillReminderDate(_ReminderID)
         End Set
     End Property
 
@@ -96,7 +96,7 @@ Public Class frmRemEdit
         btOK.Enabled = CheckBox1.Checked Or CheckBox2.Checked
     End Sub
 
-    Private Sub FillRemidnerDate(ByVal RemID As Int64)
+    Private Sub FillReminderDate(ByVal RemID As Int64)
         Dim RemDesc As String = CStr(DBTools.ExecScalar("select ReminderDesc from Reminder where ReminderID=" & CStr(RemID)))
         dtReminderDate.Value = CDate(DBTools.ExecScalar("select ReminderDate from Reminder where ReminderID=" & CStr(RemID)))
 

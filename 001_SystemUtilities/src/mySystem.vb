@@ -5,7 +5,7 @@ Imports System.DirectoryServices
 Imports Microsoft.Win32
 
 Public Class mySystem
-    Private Shared mySytemTitle As String
+    Private Shared mySystemTitle As String
     Private Shared cAppName As String = "Zalrovia"
     Private Shared AppUpdatePath As String = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), cAppName), "updates")
     Private Shared AppDBPath As String = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), cAppName), "db")
@@ -39,7 +39,7 @@ Public Class mySystem
 
     Public Shared ReadOnly Property SystemTitle() As String
         Get
-            Return cAppName + mySytemTitle
+            Return cAppName + mySystemTitle
         End Get
     End Property
 
@@ -141,9 +141,9 @@ Public Class mySystem
 
         Select Case myAuthLib.Startup
             Case myAuthLib.StartupActions.EVAL_STARTUP
-                mySytemTitle = " Client (Trial, " + myAuthLib.Info + " days left)"
+                mySystemTitle = " Client (Trial, " + myAuthLib.Info + " days left)"
             Case myAuthLib.StartupActions.EVAL_EXPIRED
-                mySytemTitle = " Client (Trial expired)"
+                mySystemTitle = " Client (Trial expired)"
                 _boolSystemFull = False
                 Return 2
             Case myAuthLib.StartupActions.LIC_STARTUP

@@ -350,7 +350,7 @@ Public Class ucBackup
                 ' Build the database archive
                 BackupProgressLabel.Text = My.Resources.Backup_In_Progress
 
-                If InializeDBArchiveBackup() Then
+                If InitializeDBArchiveBackup() Then
 
                     ' Burn to disk
                     If OpticalRadio.Checked Then
@@ -359,7 +359,7 @@ Public Class ucBackup
 
                     ' Copy to local of network path if requested
                     If MagneticRadio.Checked Then
-                        bRes = UpdateMisnonStorage()
+                        bRes = CopyArchiveToDestination()
                     End If
                     ' checks if the backup was successful to inform the
                     ' user that the backup has been created and placed at the designated location on the device
@@ -447,7 +447,7 @@ Public Class ucBackup
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function UpdateMisnonStorage() As Boolean
+    Private Function CopyArchiveToDestination() As Boolean
         ' Check if there is enough space on the referenced storage media
         If Not FitsOnTarget() Then
             MessageBox.Show(My.Resources.NotEnoughSpace, My.Resources.ProvideDiffrentLocation, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -532,7 +532,7 @@ Public Class ucBackup
 
     End Function
 
-    Private Function InializeDBArchiveBackup() As Boolean
+    Private Function InitializeDBArchiveBackup() As Boolean
         Dim objDBPrep As New DBDataPrep()
         Dim thr As New Threading.Thread(New ThreadStart(AddressOf objDBPrep.Build))
         ' Both file names must be set before thr.Start, since Build runs on the other thread and

@@ -408,13 +408,13 @@ skipDetection:
 
             ' Add a copy under the target, then remove the original. The copy includes all child
             ' nodes.
-            Dim movithing As TreeNode = CType(e.Data.GetData(nodeDragNode.GetType), TreeNode)
+            Dim movedNode As TreeNode = CType(e.Data.GetData(nodeDragNode.GetType), TreeNode)
 
-            dest.Nodes.Add(CType(movithing.Clone, TreeNode))
+            dest.Nodes.Add(CType(movedNode.Clone, TreeNode))
 
             dest.ExpandAll()
 
-            movithing.Remove()
+            movedNode.Remove()
 
             rehomeItem(dest)
             fIsChanged = True

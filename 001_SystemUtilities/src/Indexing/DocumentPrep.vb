@@ -82,7 +82,7 @@ Public Class DocumentPrep
 
             Return tempSplitColl
         Catch ex As Exception
-            Throw New Exception(My.Resources.Str136, ex)
+            Throw New Exception(My.Resources.PageSplitFailed, ex)
         End Try
     End Function
     Private Function GetGrayScaleImage(ByVal anImage As AtalaImage) As AtalaImage

@@ -16,7 +16,7 @@ Public Class Formating
                 Return stext
             End If
             'Remove Character repetitions "~~~~~"
-            sTarget = replaceString(My.Resources.Str103, String.Empty, stext)
+            sTarget = replaceString(My.Resources.TildeRun, String.Empty, stext)
             'ASCII Charaters of Interest
             For asciiCode = 65 To 125
                 If (asciiCode > 64 And asciiCode < 91) Or (asciiCode > 94 And asciiCode < 123) Then
@@ -43,7 +43,7 @@ Public Class Formating
                 End If
             Next
             'Correct single space between characters.
-            Return Regex.Replace(sTarget, My.Resources.Str104, " ")
+            Return Regex.Replace(sTarget, My.Resources.RepeatedSpaces, " ")
 
         Catch ex As Exception
             Return stext

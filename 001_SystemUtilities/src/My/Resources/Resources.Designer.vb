@@ -441,30 +441,30 @@ Namespace My.Resources
         End Property
 
         '''<summary>Looks up a localized string similar to {1} {0} &lt; {2}.</summary>
-        Friend ReadOnly Property Str33() As String
+        Friend ReadOnly Property MysqlRestoreArguments() As String
             Get
-                Return ResourceManager.GetString("Str33", resourceCulture)
+                Return ResourceManager.GetString("MysqlRestoreArguments", resourceCulture)
             End Get
         End Property
 
         '''<summary>Looks up a localized string similar to ~~~~~.</summary>
-        Friend ReadOnly Property Str103() As String
+        Friend ReadOnly Property TildeRun() As String
             Get
-                Return ResourceManager.GetString("Str103", resourceCulture)
+                Return ResourceManager.GetString("TildeRun", resourceCulture)
             End Get
         End Property
 
         '''<summary>Looks up a localized string similar to  {2,}.</summary>
-        Friend ReadOnly Property Str104() As String
+        Friend ReadOnly Property RepeatedSpaces() As String
             Get
-                Return ResourceManager.GetString("Str104", resourceCulture)
+                Return ResourceManager.GetString("RepeatedSpaces", resourceCulture)
             End Get
         End Property
 
         '''<summary>Looks up a localized string similar to The scanned pages could not be split..</summary>
-        Friend ReadOnly Property Str136() As String
+        Friend ReadOnly Property PageSplitFailed() As String
             Get
-                Return ResourceManager.GetString("Str136", resourceCulture)
+                Return ResourceManager.GetString("PageSplitFailed", resourceCulture)
             End Get
         End Property
         
