@@ -1,5 +1,3 @@
-using System.Linq;
-
 namespace clrClassLib {
     unsafe public class outputChar {
         public int char_code;
