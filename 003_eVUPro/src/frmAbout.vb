@@ -1,8 +1,8 @@
 Imports System.Drawing.Drawing2D
 
 Public Class frmAbout
-    Dim strVersionInfo As String = String.Format(My.Resources.str00295, My.Application.Info.Title)  '"About {0}"
-    Dim strCopyright As String = String.Format(My.Resources.str00296, My.Application.Info.Version.ToString) '"Version {0}"
+    Dim strAboutTitle As String = String.Format(My.Resources.AboutTitle, My.Application.Info.Title)  '"About {0}"
+    Dim strVersion As String = String.Format(My.Resources.VersionText, My.Application.Info.Version.ToString) '"Version {0}"
     Dim blnIsSplash As Boolean = False
     Dim isManuallyClosed As Boolean = False
     Public Sub New()
@@ -13,8 +13,8 @@ Public Class frmAbout
 
         'Add any initialization after the InitializeComponent() call.
 
-        Me.Text = strVersionInfo
-        Me.version.Text = strCopyright
+        Me.Text = strAboutTitle
+        Me.version.Text = strVersion
 
         If blnIsSplash Then
             isManuallyClosed = True
@@ -36,7 +36,7 @@ Public Class frmAbout
         End Get
     End Property
 
-    Private Sub AboutBox1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OKButton.Click
+    Private Sub OKButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OKButton.Click
         Me.Close()
     End Sub
 

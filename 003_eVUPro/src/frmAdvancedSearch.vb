@@ -38,8 +38,6 @@ Public Class frmAdvancedSearch
         Dim fld As folderInfo = Nothing
         Dim sfld As SubfolderInfo = Nothing
 
-        If cab Is Nothing Then cab = Nothing
-
         ' A disabled list returns Nothing, so a selection left over from an earlier cabinet is not
         ' passed on.
         If CmbSubFolders.Enabled = True Then
@@ -64,7 +62,7 @@ Public Class frmAdvancedSearch
 
     End Sub
 
-    Private Sub UsdeChecked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkUseDate.CheckedChanged
+    Private Sub ChkUseDate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkUseDate.CheckedChanged
 
         CmbOperator.SelectedText = String.Empty
 
@@ -74,7 +72,7 @@ Public Class frmAdvancedSearch
             DateTimePicker2.Visible = False
             LblAnd.Visible = False
             CmbOperator.Enabled = True
-            ' The default is "On or After" (index 2). This also raises SelectionIndex, which hides
+            ' The default is "On or After" (index 2). This also raises CmbOperator_SelectedIndexChanged, which hides
             ' the second picker, and gives btOK_Click a non-empty operator.
             CmbOperator.SelectedIndex = 2
         Else
@@ -87,7 +85,7 @@ Public Class frmAdvancedSearch
 
     End Sub
 
-    Private Sub SelectionIndex(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbOperator.SelectedIndexChanged
+    Private Sub CmbOperator_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbOperator.SelectedIndexChanged
 
         If CmbOperator.SelectedItem.ToString = "Between" Then
             DateTimePicker2.Visible = True
@@ -223,7 +221,7 @@ Public Class frmAdvancedSearch
             End If
 
             If Not _CurrentCriteria.FromDate = Date.MinValue Then
-                ' Checking the box raises UsdeChecked, which resets the picker to Now and the
+                ' Checking the box raises ChkUseDate_CheckedChanged, which resets the picker to Now and the
                 ' operator to index 2. The stored values must be assigned after it.
                 ChkUseDate.Checked = True
                 DateTimePicker1.Value = _CurrentCriteria.FromDate
@@ -237,7 +235,7 @@ Public Class frmAdvancedSearch
                     Case "Between"
                         CmbOperator.SelectedIndex = 3
                 End Select
-                ' Selecting index 3 already shows the second picker through SelectionIndex. This
+                ' Selecting index 3 already shows the second picker through CmbOperator_SelectedIndexChanged. This
                 ' block also restores the stored end date.
                 If _CurrentCriteria.DateParam = "Between" Then
                     DateTimePicker2.Visible = True

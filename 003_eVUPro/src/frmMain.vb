@@ -51,7 +51,7 @@ Public Class frmMain
     End Sub
 
 #Region "Form Events"
-    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SearchTextBox.KeyDown
+    Private Sub SearchTextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SearchTextBox.KeyDown
 
         If e.KeyCode = Keys.Enter Then
             ' Marking the key handled keeps the text box from acting on Enter, so Enter works

@@ -28,16 +28,16 @@ Namespace My.Resources
         End Property
 
         '''<summary>Looks up a localized string similar to About {0}.</summary>
-        Friend ReadOnly Property str00295() As String
+        Friend ReadOnly Property AboutTitle() As String
             Get
-                Return ResourceManager.GetString("str00295", resourceCulture)
+                Return ResourceManager.GetString("AboutTitle", resourceCulture)
             End Get
         End Property
 
         '''<summary>Looks up a localized string similar to Version {0}.</summary>
-        Friend ReadOnly Property str00296() As String
+        Friend ReadOnly Property VersionText() As String
             Get
-                Return ResourceManager.GetString("str00296", resourceCulture)
+                Return ResourceManager.GetString("VersionText", resourceCulture)
             End Get
         End Property
     End Module
