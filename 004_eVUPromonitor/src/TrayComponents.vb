@@ -6,7 +6,7 @@ Module TrayComponents
     Friend WithEvents frmNotify As New eVUPro_monitor.frmMain
 
     Private _lastCheck As DateTime
-    Dim _Resseted As Boolean = False
+    Dim _Notified As Boolean = False
 
     ''' <summary>How long a shown pop-up keeps the reminders from popping up again.</summary>
     Private ReadOnly CheckPeriod As TimeSpan = TimeSpan.FromHours(1)
@@ -34,11 +34,11 @@ Module TrayComponents
     Private Sub _Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _Timer1.Tick
         If Now >= _lastCheck.Add(CheckPeriod) Then
             _lastCheck = Now
-            _Resseted = False
+            _Notified = False
         End If
-        If _Resseted OrElse frmNotify.Visible Then Exit Sub
+        If _Notified OrElse frmNotify.Visible Then Exit Sub
         If DueReminders() > 0 Then
-            _Resseted = True
+            _Notified = True
             ShowReminders()
         End If
     End Sub

@@ -4,7 +4,7 @@ Imports DevExpress.XtraEditors
 Public Class frmMain
 
 #Region "Form Functions"
-    Private Sub btHideDisplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseDisplayButton.Click
+    Private Sub CloseDisplayButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseDisplayButton.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
@@ -17,7 +17,7 @@ Public Class frmMain
         Me.ReminderView.ShowView = True
     End Sub
 
-    Private Sub UcReminderView1_DocID(ByVal DocID As Long) Handles ReminderView.DocID
+    Private Sub ReminderView_DocID(ByVal DocID As Long) Handles ReminderView.DocID
         Dim DocView As New frmView
         DocView.DocID = DocID
 

@@ -14,7 +14,7 @@ Public Class frmView
         Me.DocDisplay.DisplayDoc = dInfo
     End Sub
 
-    Private Sub btClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
+    Private Sub CloseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
         ' Clearing the display releases the document's lock.
         Me.DocDisplay.ClearDisplay()
         Me.Close()
