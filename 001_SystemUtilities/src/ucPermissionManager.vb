@@ -31,7 +31,7 @@ Public Class ucPermissionManager
     End Sub
 
 
-    Private Sub chkversioning_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEnableSysSecurity.CheckedChanged, _
+    Private Sub SecurityOption_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEnableSysSecurity.CheckedChanged, _
                                             chkNotifyAllowAll.CheckedChanged, chkRestoreAllowAll.CheckedChanged, chkBackupAllowAll.CheckedChanged
         If ignoreevents Then Exit Sub
 
