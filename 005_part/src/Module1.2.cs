@@ -9,60 +9,40 @@ internal partial class Module1
     [return: MarshalAs(UnmanagedType.U1)]
     internal static bool IsInDllMain()
     {
-        int inDllMain;
         // 0xFFFFFFFF marks "no DllMain reason recorded". Any other value, including 0 for detach
         // and 1 for attach, means the call is inside DllMain.
-        if (Convert.ToUInt64(__native_dllmain_reason) == 0xFFFFFFFFuL)
-            inDllMain = 0;
-        else
-            inDllMain = 1;
-        return Convert.ToByte(inDllMain) != 0;
+        return Convert.ToUInt64(__native_dllmain_reason) != 0xFFFFFFFFuL;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static bool IsInProcessAttach()
     {
-        return Convert.ToByte((__native_dllmain_reason == 1u) ? 1 : 0) != 0;
+        return __native_dllmain_reason == 1u;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static bool IsInProcessDetach()
     {
-        return Convert.ToByte((__native_dllmain_reason == 0u) ? 1 : 0) != 0;
+        return __native_dllmain_reason == 0u;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static bool IsInVcclrit()
     {
-        int inVcclrit;
-        if (Convert.ToUInt64(__native_vcclrit_reason) == 0xFFFFFFFFuL)
-            inVcclrit = 0;
-        else
-            inVcclrit = 1;
-        return Convert.ToByte(inVcclrit) != 0;
+        return Convert.ToUInt64(__native_vcclrit_reason) != 0xFFFFFFFFuL;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static bool IsSafeForManagedCode()
     {
-        int result;
         // Managed code is allowed when not inside DllMain, or when a vcclrit reason is recorded.
         // Otherwise it is allowed only if the DllMain reason is neither process attach (1) nor
         // process detach (0).
         if (Convert.ToUInt64(__native_dllmain_reason) == 0xFFFFFFFFuL)
-            result = 0;
-        else
-            result = 1;
-        if (Convert.ToByte(result) == 0)
             return true;
-        result = ((Convert.ToUInt64(__native_vcclrit_reason) != 0xFFFFFFFFuL) ? 1 : 0);
-        if (Convert.ToByte(result) != 0)
+        if (Convert.ToUInt64(__native_vcclrit_reason) != 0xFFFFFFFFuL)
             return true;
-        if (Convert.ToByte((__native_dllmain_reason == 1u) ? 1 : 0) == 0 && Convert.ToByte((__native_dllmain_reason == 0u) ? 1 : 0) == 0)
-            result = 1;
-        else
-            result = 0;
-        return Convert.ToByte(result) != 0;
+        return __native_dllmain_reason != 1u && __native_dllmain_reason != 0u;
     }
 
     internal unsafe static int DoNothing(void* cookie)
@@ -74,14 +54,9 @@ internal partial class Module1
     [return: MarshalAs(UnmanagedType.U1)]
     internal static bool NeedsInitialization()
     {
-        int needed;
         // && binds tighter than ||, so the startup-state check applies only to the second clause.
         // With jzd() true and ahp false, initialization is needed whatever the startup state is.
-        if (jzd() && !ahp || jze() && !ahr && __native_startup_state == __enative_startup_state.uninitialized)
-            needed = 1;
-        else
-            needed = 0;
-        return Convert.ToByte(needed) != 0;
+        return jzd() && !ahp || jze() && !ahr && __native_startup_state == __enative_startup_state.uninitialized;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -107,22 +82,22 @@ internal partial class Module1
 
     internal static void ResetNativeProgress()
     {
-        ahk = e.Progress.State.Uninitialized;
+        initializedNativeState = e.Progress.State.Uninitialized;
     }
 
     internal static void ResetProcessProgress()
     {
-        ahf = e.Progress.State.Uninitialized;
+        initializedState = e.Progress.State.Uninitialized;
     }
 
     internal static void ResetAppDomainProgress()
     {
-        ahn = e.Progress.State.Uninitialized;
+        initializedPerAppDomainState = e.Progress.State.Uninitialized;
     }
 
     internal static void ResetVtablesProgress()
     {
-        aha = e.Progress.State.Uninitialized;
+        initializedVtablesState = e.Progress.State.Uninitialized;
     }
 
     internal unsafe static void InitializeDefaultAppDomain(e.LanguageSupport* support)
@@ -135,7 +110,7 @@ internal partial class Module1
     internal unsafe static void RegisterUnloadEvents(e.LanguageSupport* support)
     {
         SetHandleTarget((l*)support, "The C++ module failed to load during registration for the unload events.\n");
-        ogf(new EventHandler(DomainUnload));
+        RegisterUninitializer(new EventHandler(DomainUnload));
     }
 
     internal static void RunAppExitCallback()
@@ -170,7 +145,7 @@ internal partial class Module1
         {
             bool lastDomain = System.Threading.Interlocked.Decrement(ref ahs) == 0;
             _app_exit_callback();
-            if (Convert.ToByte(lastDomain) != 0)
+            if (lastDomain)
                 jzy();
         }
     }
@@ -182,19 +157,19 @@ internal partial class Module1
         try
         {
             // Mirrors the count taken in Initialize. Only the caller that brings it to zero calls
-            // jzy. Any exception is passed to oge together with the original error.
-            var lastDomain = Convert.ToByte(System.Threading.Interlocked.Decrement(ref ahs) == 0L ? 1 : 0) != 0;
+            // jzy. Any exception is passed to ThrowNestedLoadException together with the original error.
+            var lastDomain = System.Threading.Interlocked.Decrement(ref ahs) == 0L;
             RunAppExitCallback();
             if (lastDomain)
                 jzy();
         }
         catch (RuntimeWrappedException)
         {
-            oge(innerException, null);
+            ThrowNestedLoadException(innerException, null);
         }
         catch (Exception exception)
         {
-            oge(innerException, exception);
+            ThrowNestedLoadException(innerException, exception);
         }
     }
 
@@ -227,13 +202,13 @@ internal partial class Module1
             // does not lower a count it never took.
             if (counted)
                 Cleanup(support, null);
-            ogc(GetHandleTarget((l*)support), (Exception)null);
+            ThrowLoadException(GetHandleTarget((l*)support), null);
         }
         catch (Exception exception)
         {
             if (counted)
                 Cleanup(support, exception);
-            ogc(GetHandleTarget((l*)support), exception);
+            ThrowLoadException(GetHandleTarget((l*)support), exception);
         }
     }
 
@@ -310,9 +285,9 @@ internal partial class Module1
             // 128 bytes hold 32 four-byte function-pointer slots, matching the size of 32 set
             // below. Begin equal to end means the exit list starts empty.
             System.IntPtr intPtr = Marshal.AllocHGlobal(128);
-            aih = (delegate*<void>*)_encode_pointer(intPtr.ToPointer());
-            aii = aih;
-            aig = 32u;
+            __onexitbegin_m = (delegate*<void>*)_encode_pointer(intPtr.ToPointer());
+            __onexitend_m = __onexitbegin_m;
+            __exit_list_size = 32u;
             initialized = 1;
         }
         return initialized;
@@ -818,7 +793,7 @@ internal partial class Module1
 
     internal unsafe static sbyte* strchr(sbyte* _Str, int _Ch)
     {
-        return ogn(_Str, _Ch);
+        return FindChar(_Str, _Ch);
     }
 
     internal unsafe static sbyte* StringCharAt(STRING* text, int index)
@@ -831,7 +806,7 @@ internal partial class Module1
         uint chars = (uint)(*(int*)text);
         // A null buffer always yields 0, even for c == 0. With a non-null buffer, c == 0 yields 1
         // without searching, because the terminator is always present.
-        if (chars != 0u && (c == 0 || ogn((sbyte*)chars, (int)c) != null))
+        if (chars != 0u && (c == 0 || FindChar((sbyte*)chars, (int)c) != null))
             return 1;
         return 0;
     }
