@@ -513,9 +513,9 @@ internal partial class Module1
 
     internal unsafe static void TessDllApiDestruct(TessDllAPI* api)
     {
-        kdm(api);
-        free_adapted_templates(esu);
-        esu = null;
+        EndPage(api);
+        free_adapted_templates(adaptedTemplates);
+        adaptedTemplates = null;
         program_editdown(0);
         // The word at offset 4 is deleted only when nonzero. The TessDllAPI storage itself is left
         // to the caller.
@@ -527,12 +527,12 @@ internal partial class Module1
     internal unsafe static int BeginPageDefault(TessDllAPI* api, uint xsize, uint ysize, byte* buf)
     {
         // Fixed bit depth of 1. The BPP entry points take the depth from the caller.
-        return kdj(api, xsize, ysize, buf, (byte)1);
+        return BeginPage(api, xsize, ysize, buf, (byte)1);
     }
 
     internal unsafe static int BeginPageUprightDefault(TessDllAPI* api, uint xsize, uint ysize, byte* buf)
     {
-        return kdk(api, xsize, ysize, buf, (byte)1);
+        return BeginPageUpright(api, xsize, ysize, buf, (byte)1);
     }
 
     internal unsafe static void* PageResDelete(PAGE_RES* pageRes, uint flags)
@@ -546,11 +546,11 @@ internal partial class Module1
     internal unsafe static ETEXT_STRUCT* RecognizeAllWords(TessDllAPI* api)
     {
         // Same call as TessDllRecognize_a_Block with every edge set to zero.
-        return kdq(api, 0u, 0u, 0u, 0u);
+        return RecognizeBlock(api, 0u, 0u, 0u, 0u);
     }
 
     /// <summary>
-    /// Order matters: the page is ended through kdm before the adapted templates and the object at
+    /// Order matters: the page is ended through EndPage before the adapted templates and the object at
     /// offset 4 are freed, and the API object itself is deleted last. recognize is cleared even
     /// when it was already null, so a second call does nothing.
     /// </summary>
@@ -560,9 +560,9 @@ internal partial class Module1
         {
             uint owned;
             var api = recognize;
-            kdm(recognize);
-            free_adapted_templates(esu);
-            esu = null;
+            EndPage(recognize);
+            free_adapted_templates(adaptedTemplates);
+            adaptedTemplates = null;
             program_editdown(0);
             owned = (uint)(*(int*)((nint)api + 4));
             if (owned != 0)
@@ -574,9 +574,9 @@ internal partial class Module1
 
     internal unsafe static void* TessDllApiDelete(TessDllAPI* api, uint flags)
     {
-        kdm(api);
-        free_adapted_templates(esu);
-        esu = null;
+        EndPage(api);
+        free_adapted_templates(adaptedTemplates);
+        adaptedTemplates = null;
         program_editdown(0);
         uint owned = (uint)(*(int*)((nint)api + 4));
         if (owned != 0)
@@ -592,7 +592,7 @@ internal partial class Module1
         // without a language therefore never reuses a recognizer built for a specific language.
         if (recognize == null || (current_lang != null))
             TessDllInit(null);
-        return kdj(recognize, xsize, ysize, buf, bpp);
+        return BeginPage(recognize, xsize, ysize, buf, bpp);
     }
 
     internal unsafe static int TessDllBeginPageLangBPP(uint xsize, uint ysize, byte* buf, sbyte* lang, byte bpp)
@@ -620,7 +620,7 @@ internal partial class Module1
         }
         if (!sameLanguage)
             TessDllInit(lang);
-        return kdj(recognize, xsize, ysize, buf, bpp);
+        return BeginPage(recognize, xsize, ysize, buf, bpp);
     }
 
     internal unsafe static int TessDllBeginPageUprightBPP(uint xsize, uint ysize, byte* buf, sbyte* lang, byte bpp)
@@ -644,14 +644,14 @@ internal partial class Module1
         }
         if (!sameLanguage)
             TessDllInit(lang);
-        return kdk(recognize, xsize, ysize, buf, bpp);
+        return BeginPageUpright(recognize, xsize, ysize, buf, bpp);
     }
 
     internal unsafe static int TessDllBeginPage(uint xsize, uint ysize, byte* buf)
     {
         if (recognize == null || (current_lang != null))
             TessDllInit(null);
-        return kdj(recognize, xsize, ysize, buf, (byte)1);
+        return BeginPage(recognize, xsize, ysize, buf, (byte)1);
     }
 
     internal unsafe static int TessDllBeginPageLang(uint xsize, uint ysize, byte* buf, sbyte* lang)
@@ -675,7 +675,7 @@ internal partial class Module1
         }
         if (!sameLanguage)
             TessDllInit(lang);
-        return kdj(recognize, xsize, ysize, buf, (byte)1);
+        return BeginPage(recognize, xsize, ysize, buf, (byte)1);
     }
 
     internal unsafe static int TessDllBeginPageUpright(uint xsize, uint ysize, byte* buf, sbyte* lang)
@@ -699,22 +699,22 @@ internal partial class Module1
         }
         if (!sameLanguage)
             TessDllInit(lang);
-        return kdk(recognize, xsize, ysize, buf, (byte)1);
+        return BeginPageUpright(recognize, xsize, ysize, buf, (byte)1);
     }
 
     internal unsafe static void TessDllEndPage()
     {
-        kdm(recognize);
+        EndPage(recognize);
     }
 
     internal unsafe static ETEXT_STRUCT* TessDllRecognize_a_Block(uint left, uint right, uint top, uint bottom)
     {
-        return kdq(recognize, left, right, top, bottom);
+        return RecognizeBlock(recognize, left, right, top, bottom);
     }
 
     internal unsafe static ETEXT_STRUCT* TessDllRecognize_all_Words()
     {
-        return kdq(recognize, 0u, 0u, 0u, 0u);
+        return RecognizeBlock(recognize, 0u, 0u, 0u, 0u);
     }
 
     internal unsafe static void ReleaseRecognize()
@@ -723,9 +723,9 @@ internal partial class Module1
         {
             uint owned;
             var api = recognize;
-            kdm(recognize);
-            free_adapted_templates(esu);
-            esu = null;
+            EndPage(recognize);
+            free_adapted_templates(adaptedTemplates);
+            adaptedTemplates = null;
             program_editdown(0);
             owned = (uint)(*(int*)((nint)api + 4));
             if (owned != 0)
@@ -746,9 +746,9 @@ internal partial class Module1
         {
             uint owned;
             var api = recognize;
-            kdm(recognize);
-            free_adapted_templates(esu);
-            esu = null;
+            EndPage(recognize);
+            free_adapted_templates(adaptedTemplates);
+            adaptedTemplates = null;
             program_editdown(0);
             owned = (uint)(*(int*)((nint)api + 4));
             if (owned != 0)
@@ -783,12 +783,12 @@ internal partial class Module1
         // Always discards and rebuilds the recognizer, even when the language would match, then
         // begins a page at bit depth 1.
         InitRecognize();
-        return kdj(recognize, xsize, ysize, buf, (byte)1);
+        return BeginPage(recognize, xsize, ysize, buf, (byte)1);
     }
 
     internal unsafe static ETEXT_STRUCT* reconize_a_word(uint left, uint right, uint top, uint bottom)
     {
-        return kdq(recognize, left, right, top, bottom);
+        return RecognizeBlock(recognize, left, right, top, bottom);
     }
 
     internal unsafe static sbyte* strchr(sbyte* _Str, int _Ch)
