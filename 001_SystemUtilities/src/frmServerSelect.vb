@@ -9,7 +9,7 @@ Public Class frmServerSelect
     ''' <summary>
     ''' Passed straight to ServerTextBox.Enabled, so True leaves the box editable.
     ''' </summary>
-    Private readOnlyserver As Boolean = True
+    Private serverEditable As Boolean = True
     ''' <summary>
     ''' Get/Set the value of the text in the server textbox
     ''' </summary>
@@ -22,7 +22,7 @@ Public Class frmServerSelect
             _Server = value
             ' Locks the server textbox, but only if set before the form loads, since Load reads
             ' this flag once.
-            readOnlyserver = False
+            serverEditable = False
         End Set
     End Property
     ''' <summary>
@@ -82,7 +82,7 @@ Public Class frmServerSelect
         ' Setting the text here fires checkText, so a preset server name enables Connect straight
         ' away. An empty one leaves it disabled.
         ServerTextBox.Text = _Server
-        ServerTextBox.Enabled = readOnlyserver
+        ServerTextBox.Enabled = serverEditable
     End Sub
 #End Region
 End Class
